@@ -1,0 +1,369 @@
+Partial Public Class frmTroubleShoot
+    Inherits System.Windows.Forms.Form
+
+#Region " Windows Form Designer generated code "
+
+#End Region
+
+    ''' <summary>
+    ''' Each box pair is filled in its own Try, so a missing or non-date value (DBNull included)
+    ''' resets only that pair to its placeholder and the other timestamps still show.
+    ''' </summary>
+    Private Sub grdTimes_AfterRowActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdTimes.AfterRowActivate
+        Dim ActualDate3 As String
+        Try
+            ' The grid's active row index is used to read row n of table 0, so the grid's row
+            ' order must match the DataSet's row order.
+            ActualDate3 = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("CallReceived")), "HH:mm:ss")
+
+            txtCallTime.Text = ActualDate3
+        Catch
+            ' This placeholder also appears when no row is active, because ActiveRow is Nothing
+            ' and the lookup throws inside the Try.
+            txtCallTime.Text = "00:00:00"
+
+        End Try
+        Dim ActualDate2_1 As String
+        Try
+            ' ToShortDateString follows the current culture, and the save handler parses the text
+            ' back with that same culture.
+            ActualDate2_1 = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("CallReceived")).ToShortDateString()
+            txtCallDate.Text = ActualDate2_1
+        Catch
+            txtCallDate.Text = "mm/dd/yyyy"
+
+        End Try
+        Dim ActualDate1 As String
+        Try
+            ActualDate1 = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Dispatched")), "HH:mm:ss")
+
+            txtDPTime.Text = ActualDate1
+        Catch
+            txtDPTime.Text = "00:00:00"
+
+        End Try
+        Dim ActualDate2 As String
+        Try
+            ActualDate2 = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Dispatched")).ToShortDateString()
+            txtDPDate.Text = ActualDate2
+        Catch
+            txtDPDate.Text = "mm/dd/yyyy"
+
+        End Try
+        Dim ActualDate4 As String
+        Try
+            ActualDate4 = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("EnRoute")), "HH:mm:ss")
+
+            txtERTime.Text = ActualDate4
+        Catch
+            txtERTime.Text = "00:00:00"
+
+        End Try
+        Dim ActualDate2_2 As String
+        Try
+            ActualDate2_2 = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("EnRoute")).ToShortDateString()
+            txtERDate.Text = ActualDate2_2
+        Catch
+            txtERDate.Text = "mm/dd/yyyy"
+
+        End Try
+        Dim ActualDate5 As String
+        Try
+            ActualDate5 = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("OnScene")), "HH:mm:ss")
+
+            txtOSTime.Text = ActualDate5
+        Catch
+            txtOSTime.Text = "00:00:00"
+
+        End Try
+        Dim ActualDate2_3 As String
+        Try
+            ActualDate2_3 = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("OnScene")).ToShortDateString()
+            txtOSDate.Text = ActualDate2_3
+        Catch
+            txtOSDate.Text = "mm/dd/yyyy"
+
+        End Try
+        Dim ActualDate6 As String
+        Try
+            ActualDate6 = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Contact")), "HH:mm:ss")
+
+            txtCTTime.Text = ActualDate6
+        Catch
+            txtCTTime.Text = "00:00:00"
+
+        End Try
+        Dim ActualDate2_4 As String
+        Try
+            ActualDate2_4 = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Contact")).ToShortDateString()
+            txtCTDate.Text = ActualDate2_4
+        Catch
+            txtCTDate.Text = "mm/dd/yyyy"
+
+        End Try
+        Dim ActualDate7 As String
+        Try
+            ActualDate7 = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Transport")), "HH:mm:ss")
+
+            txtTRTime.Text = ActualDate7
+        Catch
+            txtTRTime.Text = "00:00:00"
+
+        End Try
+        Dim ActualDate2_5 As String
+        Try
+            ActualDate2_5 = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Transport")).ToShortDateString()
+            txtTRDate.Text = ActualDate2_5
+        Catch
+            txtTRDate.Text = "mm/dd/yyyy"
+
+        End Try
+        Dim ActualDate8 As String
+        Try
+            ActualDate8 = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Arrived")), "HH:mm:ss")
+
+            txtARTime.Text = ActualDate8
+        Catch
+            txtARTime.Text = "00:00:00"
+
+        End Try
+        Dim ActualDate2_6 As String
+        Try
+            ActualDate2_6 = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Arrived")).ToShortDateString()
+            txtARDate.Text = ActualDate2_6
+        Catch
+            txtARDate.Text = "mm/dd/yyyy"
+
+        End Try
+        Dim ActualDate9 As String
+        Try
+            ActualDate9 = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Clear")), "HH:mm:ss")
+
+            txtCLTime.Text = ActualDate9
+        Catch
+            txtCLTime.Text = "00:00:00"
+
+        End Try
+        Dim ActualDate2_7 As String
+        Try
+            ActualDate2_7 = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Clear")).ToShortDateString()
+            txtCLDate.Text = ActualDate2_7
+        Catch
+            txtCLDate.Text = "mm/dd/yyyy"
+
+        End Try
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Writes the eight timestamp boxes of the active run back to CallSheet, then reloads the grid
+    ''' with the current date range and flags.
+    ''' </summary>
+    Private Sub btnAETime_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAETime.Click
+        Me.Cursor = Cursors.WaitCursor
+        ' The run number is taken before any update runs, so it stays the same for all eight
+        ' statements even if the grid changes later.
+        Dim RunNumber As Integer = dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Run")
+        Dim Command As New SqlClient.SqlCommand
+        Dim Connection As New SqlClient.SqlConnection((New RENVOBEX.DAC.Connection).Value)
+        Dim SQLErrs As SqlClient.SqlException
+
+        ' Keeps only the date part of one box and only the time part of the other, then joins
+        ' them. In en-US, "3/5/2014" and "14:07" give "3/5/2014 2:07:00 PM".
+        Dim ConcatDateTime1 As Date = CDate(Convert.ToDateTime(txtCallDate.Text).ToShortDateString & " " & Convert.ToDateTime(txtCallTime.Text).ToLongTimeString)
+        ' The Date is turned into SQL text with the current culture's format, so the server has to
+        ' read dates in that same order.
+        Dim SQLUpdate1 As String = "Update CallSheet Set CallReceived = '" & ConcatDateTime1 & "'  where Run  = '" & RunNumber & "'"
+        With Command
+            .Connection = Connection
+            .CommandType = CommandType.Text
+            .CommandText = SQLUpdate1
+        End With
+        ' The connection is opened once here and reused by every later update and by the reload
+        ' below.
+        Try
+            Connection.Open()
+            Command.ExecuteNonQuery()
+        Catch SQLErrs
+            MsgBox(SQLErrs.Message)
+        End Try
+
+        ' Each column is a separate UPDATE with no transaction, so columns written before a
+        ' failure stay written. Only SqlException is caught; the text-to-date conversions sit
+        ' outside the Try blocks.
+        Dim ConcatDateTime2 As Date = CDate(Convert.ToDateTime(txtDPDate.Text).ToShortDateString & " " & Convert.ToDateTime(txtDPTime.Text).ToLongTimeString)
+        Dim SQLUpdate2 As String = "Update CallSheet Set Dispatched = '" & ConcatDateTime2 & "'  where Run  = '" & RunNumber & "'"
+        With Command
+            .Connection = Connection
+            .CommandType = CommandType.Text
+            .CommandText = SQLUpdate2
+        End With
+        Try
+            Command.ExecuteNonQuery()
+        Catch SQLErrs
+            MsgBox(SQLErrs.Message)
+        End Try
+
+        Dim ConcatDateTime3 As Date = CDate(Convert.ToDateTime(txtERDate.Text).ToShortDateString & " " & Convert.ToDateTime(txtERTime.Text).ToLongTimeString)
+        Dim SQLUpdate3 As String = "Update CallSheet Set EnRoute = '" & ConcatDateTime3 & "'  where Run  = '" & RunNumber & "'"
+        With Command
+            .Connection = Connection
+            .CommandType = CommandType.Text
+            .CommandText = SQLUpdate3
+        End With
+        Try
+            Command.ExecuteNonQuery()
+        Catch SQLErrs
+            MsgBox(SQLErrs.Message)
+        End Try
+
+        Dim ConcatDateTime4 As Date = CDate(Convert.ToDateTime(txtOSDate.Text).ToShortDateString & " " & Convert.ToDateTime(txtOSTime.Text).ToLongTimeString)
+        Dim SQLUpdate4 As String = "Update CallSheet Set OnScene = '" & ConcatDateTime4 & "'  where Run  = '" & RunNumber & "'"
+        With Command
+            .Connection = Connection
+            .CommandType = CommandType.Text
+            .CommandText = SQLUpdate4
+        End With
+        Try
+            Command.ExecuteNonQuery()
+        Catch SQLErrs
+            MsgBox(SQLErrs.Message)
+        End Try
+        ' This is an exact string comparison on the box text, so the same date written in another
+        ' format, such as "01/01/1900", takes the first branch.
+        If txtCTDate.Text <> "1/1/1900" Then
+            Dim ConcatDateTime5 As Date = CDate(Convert.ToDateTime(txtCTDate.Text).ToShortDateString & " " & Convert.ToDateTime(txtCTTime.Text).ToLongTimeString)
+            Dim SQLUpdate5 As String = "Update CallSheet Set Contact = '" & ConcatDateTime5 & "'  where Run  = '" & RunNumber & "'"
+            With Command
+                .Connection = Connection
+                .CommandType = CommandType.Text
+                .CommandText = SQLUpdate5
+            End With
+            Try
+                Command.ExecuteNonQuery()
+            Catch SQLErrs
+                MsgBox(SQLErrs.Message)
+            End Try
+        Else
+            ' The literal is written without a time part, and whatever is in the Contact time box
+            ' is ignored.
+            Dim SQLUpdate5 As String = "Update CallSheet Set Contact = '" & "1/1/1900" & "'  where Run  = '" & RunNumber & "'"
+            With Command
+                .Connection = Connection
+                .CommandType = CommandType.Text
+                .CommandText = SQLUpdate5
+            End With
+            Try
+                Command.ExecuteNonQuery()
+            Catch SQLErrs
+                MsgBox(SQLErrs.Message)
+            End Try
+        End If
+        Dim ConcatDateTime6 As Date = CDate(Convert.ToDateTime(txtTRDate.Text).ToShortDateString & " " & Convert.ToDateTime(txtTRTime.Text).ToLongTimeString)
+        Dim SQLUpdate6 As String = "Update CallSheet Set Transport = '" & ConcatDateTime6 & "'  where Run  = '" & RunNumber & "'"
+        With Command
+            .Connection = Connection
+            .CommandType = CommandType.Text
+            .CommandText = SQLUpdate6
+        End With
+        Try
+            Command.ExecuteNonQuery()
+        Catch SQLErrs
+            MsgBox(SQLErrs.Message)
+        End Try
+
+        Dim ConcatDateTime7 As Date = CDate(Convert.ToDateTime(txtARDate.Text).ToShortDateString & " " & Convert.ToDateTime(txtARTime.Text).ToLongTimeString)
+
+        Dim SQLUpdate7 As String = "Update CallSheet Set Arrived = '" & ConcatDateTime7 & "'  where Run  = '" & RunNumber & "'"
+        With Command
+            .Connection = Connection
+            .CommandType = CommandType.Text
+            .CommandText = SQLUpdate7
+        End With
+        Try
+            Command.ExecuteNonQuery()
+        Catch SQLErrs
+            MsgBox(SQLErrs.Message)
+        End Try
+        Dim ConcatDateTime8 As Date = CDate(Convert.ToDateTime(txtCLDate.Text).ToShortDateString & " " & Convert.ToDateTime(txtCLTime.Text).ToLongTimeString)
+        Dim SQLUpdate8 As String = "Update CallSheet Set Clear = '" & ConcatDateTime8 & "'  where Run  = '" & RunNumber & "'"
+        With Command
+            .Connection = Connection
+            .CommandType = CommandType.Text
+            .CommandText = SQLUpdate8
+        End With
+        Try
+            Command.ExecuteNonQuery()
+        Catch SQLErrs
+            MsgBox(SQLErrs.Message)
+        Finally
+            ' The command is released only after the last update, because every update before it
+            ' reuses the same object.
+            Command = Nothing
+        End Try
+
+        ' The old DataSet is discarded so that the reload below builds a new table 0 for the grid
+        ' and the row-activate handler.
+        dsTime = Nothing
+
+
+        Dim DateBegin As Date
+        Dim DateEnd As Date
+        Dim CancelIt As Boolean = False
+        Dim RefusedIt As Boolean = False
+
+
+        If chkCancel.Checked = True Then
+            CancelIt = True
+        End If
+
+        If chkRefused.Checked = True Then
+            RefusedIt = True
+        End If
+
+        ' The ToShortDateString/CDate round trip drops the time of day, so both bounds are
+        ' midnight of their picked dates.
+        DateBegin = CDate(dtTimeBegin.Value.ToShortDateString)
+
+        DateEnd = CDate(dtTimeEnd.Value.ToShortDateString)
+        Dim DA As New SqlClient.SqlDataAdapter
+
+        dsTime = New DataSet
+
+        DA.SelectCommand = New SqlClient.SqlCommand
+        With DA.SelectCommand
+
+            .Connection = Connection
+            ' An unchecked box means "flag = 0", not "any value". Each of the four checkbox
+            ' combinations picks exactly one Cancel/Refused pair, and only completed runs are
+            ' listed.
+            If CancelIt = True And RefusedIt = False Then
+                .CommandText = "select Run,CallDate,CallReceived,Dispatched,EnRoute,OnScene,Contact,Transport,Arrived,Clear from CallSheet where Complete ='1' and Cancel = '1' and Refused= '0' and CallDate between '" & _
+                DateBegin & "'  and   '" & DateEnd & "' order by Run asc"
+            ElseIf RefusedIt = True And CancelIt = False Then
+                .CommandText = "select Run,CallDate,CallReceived,Dispatched,EnRoute,OnScene,Contact,Transport,Arrived,Clear from CallSheet where Complete ='1' and Cancel = '0' and Refused= '1' and CallDate between '" & _
+                DateBegin & "'  and   '" & DateEnd & "' order by Run asc"
+            ElseIf CancelIt = True And RefusedIt = True Then
+                .CommandText = "select Run,CallDate,CallReceived,Dispatched,EnRoute,OnScene,Contact,Transport,Arrived,Clear from CallSheet where Complete ='1' and Cancel = '1' and Refused= '1' and CallDate between '" & _
+                DateBegin & "'  and   '" & DateEnd & "' order by Run asc"
+            Else
+                .CommandText = "select Run,CallDate,CallReceived,Dispatched,EnRoute,OnScene,Contact,Transport,Arrived,Clear from CallSheet where Complete ='1' and Cancel = '0' and Refused= '0' and CallDate between '" & _
+                DateBegin & "'  and   '" & DateEnd & "' order by Run asc"
+            End If
+            .CommandType = CommandType.Text
+
+        End With
+
+        ' Because the DataSet is new, the "CallSheet" table filled here is table 0, which is the
+        ' index AfterRowActivate reads.
+        DA.Fill(dsTime, "CallSheet")
+
+        grdTimes.DataSource = dsTime
+
+        ' The wait cursor is restored only when the whole save and reload finishes.
+        Me.Cursor = Cursors.Default
+
+    End Sub
+
+End Class
