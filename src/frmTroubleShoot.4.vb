@@ -3,6 +3,58 @@ Imports System.Data.SqlClient
 Partial Public Class frmTroubleShoot
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Lists the employees that All, Active or Inactive selects, by name: the same selection that
+    ''' the save reloads the list with.
+    ''' </summary>
+    Private Sub btnGetEmpData_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnGetEmpData.Click
+        Dim sqlDa As New SqlDataAdapter()
+        dsEmpData = New DataSet
+        sqlDa.SelectCommand = New SqlCommand()
+        With sqlDa.SelectCommand
+            .Connection = New SqlConnection(New Connection().Value)
+            If chkAll.Checked Then
+                .CommandText = "select EmployeeID,Name,Active from Employee order by Name asc"
+            ElseIf chkFetchActive.Checked Then
+                .CommandText = "select EmployeeID,Name,Active from Employee where Active='1' order by Name asc"
+            Else
+                .CommandText = "select EmployeeID,Name,Active from Employee where Active = '0' order by Name asc"
+            End If
+            .CommandType = CommandType.Text
+        End With
+        sqlDa.Fill(dsEmpData, "Employee")
+
+        lstEmp.Items.Clear()
+        Dim ord As Integer
+        For ord = 0 To dsEmpData.Tables(0).Rows.Count - 1
+            lstEmp.Items.Add(dsEmpData.Tables(0).Rows(ord).Item("Name").ToString)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Lists the picked employee's services that start within the Begin Date and End Date days, in
+    ''' time order. Clearing the list also lands here, with no employee picked.
+    ''' </summary>
+    Private Sub lstEmp_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lstEmp.SelectedIndexChanged
+        If lstEmp.SelectedIndex = -1 Then
+            Exit Sub
+        End If
+        Dim sqlDa As New SqlDataAdapter()
+        dsEmpTime = New DataSet
+        sqlDa.SelectCommand = New SqlCommand()
+        With sqlDa.SelectCommand
+            .Connection = New SqlConnection(New Connection().Value)
+            ' The whole end day counts: the range runs up to midnight after the end date.
+            .CommandText = "select ServiceID,StartTime,EndTime,Complete,Assigned,TT from EmployeeService where EmployeeID = @EmployeeID and StartTime >= @BeginDate and StartTime < @EndDate order by StartTime asc"
+            .Parameters.AddWithValue("@EmployeeID", dsEmpData.Tables(0).Rows(lstEmp.SelectedIndex).Item("EmployeeID"))
+            .Parameters.AddWithValue("@BeginDate", dtBeginDate.Value.Date)
+            .Parameters.AddWithValue("@EndDate", dtEndDate.Value.Date.AddDays(1))
+            .CommandType = CommandType.Text
+        End With
+        sqlDa.Fill(dsEmpTime, "EmployeeService")
+        grdEmpTime.DataSource = dsEmpTime
+    End Sub
+
     Private Sub grdEmpTime_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles grdEmpTime.InitializeLayout
         ' Every column is hidden first and only the columns named below are shown. A column added
         ' to the query stays hidden unless it is listed here.

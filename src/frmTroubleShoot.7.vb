@@ -290,6 +290,8 @@ Partial Public Class frmTroubleShoot
                 End If
                 If chkApp.Checked = True Then
                     'App History
+                    Str = "Delete From AppHistory Where HistoryID = @HistoryID"
+                    cmd.Parameters.AddWithValue("@HistoryID", HistoryID)
                 End If
 
                 With cmd
@@ -318,6 +320,8 @@ Partial Public Class frmTroubleShoot
                 End If
                 If chkApp.Checked = True Then
                     'App History
+                    Str2 = "Delete From AppHistoryDetail Where HistoryID = @HistoryID AND FieldName = @FieldName "
+                    cmd.Parameters.AddWithValue("@FieldName", FieldName)
                 End If
 
                 With cmd
@@ -462,7 +466,8 @@ Partial Public Class frmTroubleShoot
             With da.SelectCommand
                 .Connection = connection
                 ' Only active patients are visited, newest PatientID first. The whole list is
-                ' loaded before any update runs.
+                ' loaded before any update runs, so it still holds the duplicates that a pass
+                ' sets inactive; the check below skips them.
                 .CommandText = "Select * from Patient Where Active='" & 1 & "' Order by PatientID DESC "
                 .CommandType = CommandType.Text
             End With
@@ -534,8 +539,10 @@ Partial Public Class frmTroubleShoot
 
                     Try
                         ' The row being processed matches its own values, so more than one row
-                        ' means at least one other record shares the name and both locations.
-                        If DSU.Tables(0).Rows.Count > 1 Then
+                        ' means at least one other record shares the name and both locations. A
+                        ' row that an earlier pass of this run already set inactive is skipped, so
+                        ' the copy kept by that pass stays active.
+                        If DSU.Tables(0).Rows.Count > 1 AndAlso DSU.Tables(0).Select("PatientID = " & intid)(0)("Active") = 1 Then
                             Dim u As Integer
 
                             For u = 0 To DSU.Tables(0).Rows.Count - 1

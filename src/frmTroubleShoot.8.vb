@@ -10,6 +10,96 @@ Imports RENVOBEX.Screen
 Partial Public Class frmTroubleShoot
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Lists the active patients by last and first name. The list and dsPatient hold them in the
+    ''' same order, which the selection handler relies on.
+    ''' </summary>
+    Private Sub btnGetPatient_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetPatient.Click
+        Dim daPatient As New SqlDataAdapter
+        daPatient.SelectCommand = New SqlCommand
+        With daPatient.SelectCommand
+            .Connection = New SqlConnection(New RENVOBEX.DAC.Connection().Value)
+            .CommandText = "Select PatientID,SSN,FirstName,LastName,LastPickupLocation,LastPUAddress,LastDestination,LastDestAddress from Patient Where Active = @Active Order by LastName, FirstName"
+            .Parameters.AddWithValue("@Active", 1)
+            .CommandType = CommandType.Text
+        End With
+        dsPatient = New DataSet
+        daPatient.Fill(dsPatient, "Patient")
+
+        ' The selection handler cannot read a row while the list has none selected.
+        RemoveHandler lstPatient1.SelectedIndexChanged, AddressOf lstPatient1_SelectedIndexChanged
+        lstPatient1.Items.Clear()
+        For Each row As DataRow In dsPatient.Tables(0).Rows
+            lstPatient1.Items.Add(PatientName(row))
+        Next
+        AddHandler lstPatient1.SelectedIndexChanged, AddressOf lstPatient1_SelectedIndexChanged
+    End Sub
+
+    Private Function PatientName(ByVal row As DataRow) As String
+        Return row("LastName").ToString & ", " & row("FirstName").ToString
+    End Function
+
+    ''' <summary>
+    ''' Writes the edited Patient ID, first and last name to the picked patient, and the new ID to
+    ''' that patient's call sheets, as Clean - Update Patient Database writes them.
+    ''' </summary>
+    Private Sub btnFix1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFix1.Click
+        If lstPatient1.SelectedIndex = -1 Then
+            Exit Sub
+        End If
+        Dim row As DataRow = dsPatient.Tables(0).Rows(lstPatient1.SelectedIndex)
+        Dim cn As New SqlConnection(New RENVOBEX.DAC.Connection().Value)
+        Dim cmPatient As New SqlCommand("Update Patient Set SSN=@SSN, FirstName=@FirstName, LastName=@LastName where PatientID=@PID", cn)
+        cmPatient.Parameters.AddWithValue("@SSN", txtPatientID1.Text)
+        cmPatient.Parameters.AddWithValue("@FirstName", txtFirstName1.Text)
+        cmPatient.Parameters.AddWithValue("@LastName", txtLastName1.Text)
+        cmPatient.Parameters.AddWithValue("@PID", row("PatientID"))
+        Dim cmCallSheet As New SqlCommand("Update CallSheet Set PatientID=@SSN where PID=@PID", cn)
+        cmCallSheet.Parameters.AddWithValue("@SSN", txtPatientID1.Text)
+        cmCallSheet.Parameters.AddWithValue("@PID", row("PatientID"))
+        Try
+            cn.Open()
+            cmPatient.ExecuteNonQuery()
+            cmCallSheet.ExecuteNonQuery()
+        Catch ex As SqlException
+            MsgBox(ex.Message)
+            Exit Sub
+        Finally
+            cn.Close()
+        End Try
+        row("SSN") = txtPatientID1.Text
+        row("FirstName") = txtFirstName1.Text
+        row("LastName") = txtLastName1.Text
+        lstPatient1.Items(lstPatient1.SelectedIndex) = PatientName(row)
+    End Sub
+
+    ''' <summary>
+    ''' Sets the picked patient inactive and takes them off the list and out of dsPatient.
+    ''' </summary>
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        Dim index As Integer = lstPatient1.SelectedIndex
+        If index = -1 Then
+            Exit Sub
+        End If
+        Dim cn As New SqlConnection(New RENVOBEX.DAC.Connection().Value)
+        Dim cmPatient As New SqlCommand("Update Patient set Active=@Active where PatientID=@PID", cn)
+        cmPatient.Parameters.AddWithValue("@Active", 0)
+        cmPatient.Parameters.AddWithValue("@PID", dsPatient.Tables(0).Rows(index)("PatientID"))
+        Try
+            cn.Open()
+            cmPatient.ExecuteNonQuery()
+        Catch ex As SqlException
+            MsgBox(ex.Message)
+            Exit Sub
+        Finally
+            cn.Close()
+        End Try
+        RemoveHandler lstPatient1.SelectedIndexChanged, AddressOf lstPatient1_SelectedIndexChanged
+        lstPatient1.Items.RemoveAt(index)
+        dsPatient.Tables(0).Rows.RemoveAt(index)
+        AddHandler lstPatient1.SelectedIndexChanged, AddressOf lstPatient1_SelectedIndexChanged
+    End Sub
+
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' Nothing runs unless the user confirms, because the run changes patient codes and call
         ' sheets in place.

@@ -1,0 +1,45 @@
+#!/usr/bin/env bash
+# bash run.sh test   installs what this machine lacks, builds everything, brings up the database and
+#                    runs the tests
+# bash run.sh start  the same, then starts the program (under Xvfb when there is no display)
+set -euo pipefail
+cd "$(dirname "$0")"
+export LANG=en_US.UTF-8
+
+need=()
+command -v mono >/dev/null || need+=(mono-complete)
+command -v xvfb-run >/dev/null || need+=(xvfb xauth)
+ls /usr/lib/postgresql/*/bin/postgres >/dev/null 2>&1 || need+=(postgresql)
+if [ ${#need[@]} -gt 0 ]; then
+  apt-get update -qq
+  DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${need[@]}" >/dev/null
+fi
+
+dotnet build -v q -nologo stubs/SqlServer/SqlServer.vbproj
+dotnet build -v q -nologo "$([ "${1:-test}" = start ] && echo src/EditSQLViewDesign.vbproj || echo tests/Tests.vbproj)"
+
+# PostgreSQL behind the SQL Server stand-in: a cluster of its own on 127.0.0.1:5433.
+pg=$(ls -d /usr/lib/postgresql/*/bin | sort -V | tail -1)
+data=/tmp/renvobex-pg
+if [ ! -f $data/PG_VERSION ]; then
+  mkdir -p $data && chown postgres $data
+  runuser -u postgres -- "$pg/initdb" -D $data -A trust -U postgres --no-sync >/dev/null
+fi
+runuser -u postgres -- "$pg/pg_ctl" -D $data status >/dev/null ||
+  runuser -u postgres -- "$pg/pg_ctl" -D $data -o "-p 5433 -k /tmp -c listen_addresses=127.0.0.1" -l $data/log -w start >/dev/null
+
+# The SQL Server stand-in on 127.0.0.1:1433, and the schema loaded through it.
+standin=stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll
+[ -f /tmp/renvobex-sqlserver.pid ] && kill "$(cat /tmp/renvobex-sqlserver.pid)" 2>/dev/null && sleep 1
+nohup dotnet $standin >/tmp/renvobex-sqlserver.log 2>&1 &
+echo $! >/tmp/renvobex-sqlserver.pid
+dotnet $standin --load src/Schema.sql RENVOBEX
+until (echo >/dev/tcp/127.0.0.1/1433) 2>/dev/null; do sleep 0.2; done
+
+if [ "${1:-test}" = start ]; then
+  exe=src/bin/Debug/net48/EditSQLViewDesign.exe
+  if [ -n "${DISPLAY:-}" ]; then mono $exe; else xvfb-run -a mono $exe; fi
+else
+  runner=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
+  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/Tests.dll
+fi
