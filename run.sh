@@ -30,16 +30,17 @@ runuser -u postgres -- "$pg/pg_ctl" -D $data status >/dev/null ||
 
 # The SQL Server stand-in on 127.0.0.1:1433, and the schema loaded through it.
 standin=stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll
-[ -f /tmp/renvobex-sqlserver.pid ] && kill "$(cat /tmp/renvobex-sqlserver.pid)" 2>/dev/null && sleep 1
+pkill -f 'net10.0/SqlServer.dll$' && sleep 1
 nohup dotnet $standin >/tmp/renvobex-sqlserver.log 2>&1 &
-echo $! >/tmp/renvobex-sqlserver.pid
 dotnet $standin --load src/Schema.sql RENVOBEX
-until (echo >/dev/tcp/127.0.0.1/1433) 2>/dev/null; do sleep 0.2; done
+for i in $(seq 50); do (echo >/dev/tcp/127.0.0.1/1433) 2>/dev/null && break; sleep 0.2; done
 
 if [ "${1:-test}" = start ]; then
   exe=src/bin/Debug/net48/EditSQLViewDesign.exe
   if [ -n "${DISPLAY:-}" ]; then mono $exe; else xvfb-run -a mono $exe; fi
 else
   runner=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
-  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/Tests.dll
+  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/Tests.dll | tee /tmp/renvobex-tests.log
+  sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' /tmp/renvobex-tests.log |
+    while read total errors failed skipped; do echo "tests: $((total - failed - skipped)) passed, $((failed + errors)) failed, $skipped skipped"; done
 fi

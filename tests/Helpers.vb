@@ -75,6 +75,7 @@ Friend Class Dialogs
             End If
             Dim reply As String = answers.Dequeue()
             If TypeOf dialog Is subWarning Then
+                If Not Ui.Find(Of TextBox)(dialog, "txtPwd").Visible Then Messages.Add("UNEXPECTED: no password box")
                 Ui.Find(Of TextBox)(dialog, "txtPwd").Text = reply
                 reply = "OK"
             Else
@@ -121,6 +122,7 @@ Friend Module Ui
         If index >= 3 Then
             Using answer As New Dialogs(password)
                 Find(Of TabControl)(form, "TabControlExt1").SelectedIndex = index
+                Assert.Empty(answer.Messages)
             End Using
         Else
             Find(Of TabControl)(form, "TabControlExt1").SelectedIndex = index
@@ -179,6 +181,11 @@ Friend Module Rows
         Exec("insert into Patient (PatientID, FirstName, LastName, SSN, DoB, LastPickupLocation, LastPUAddress, LastDestination, LastDestAddress, Active, CallerType, LastServiceType) " &
              "values (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, 2, 2)",
              id, firstName, lastName, code, born, pickup, "1 Main St", destination, "9 Oak Ave", active)
+    End Sub
+
+    ''' <summary>Sets one stage time of a call sheet.</summary>
+    Sub SetStage(ByVal run As Integer, ByVal stage As String, ByVal moment As Date)
+        Exec("update CallSheet set " & stage & " = @p0 where Run = @p1", moment, run)
     End Sub
 
 End Module
