@@ -130,15 +130,16 @@ Friend Module Ui
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Clicks a button that opens no dialog.</summary>
     Sub Click(ByVal form As Form, ByVal name As String)
-        Find(Of Button)(form, name).PerformClick()
-        Application.DoEvents()
+        Assert.Empty(ClickAnswering(form, name))
     End Sub
 
     ''' <summary>Clicks a button and answers the dialogs it opens; returns their messages.</summary>
     Function ClickAnswering(ByVal form As Form, ByVal name As String, ParamArray answers As String()) As List(Of String)
         Using dialogs As New Dialogs(answers)
-            Click(form, name)
+            Find(Of Button)(form, name).PerformClick()
+            Application.DoEvents()
             Assert.Equal(0, dialogs.Unused)
             Return dialogs.Messages
         End Using

@@ -271,7 +271,7 @@ Namespace Infragistics.Win.UltraWinGrid
 
         ''' <summary>
         ''' Takes a DataSet (its first table is shown) or a table. After binding, InitializeLayout is
-        ''' raised once and InitializeRow once for each row, and no row is active.
+        ''' raised once and InitializeRow once for each row, and no row is active or selected.
         ''' </summary>
         Public Shadows Property DataSource As Object
             Get
@@ -284,6 +284,7 @@ Namespace Infragistics.Win.UltraWinGrid
                 binding = True
                 MyBase.DataSource = table
                 CurrentCell = Nothing
+                ClearSelection()
                 activeIndex = -1
                 DisplayLayout.Load(Columns.Cast(Of DataGridViewColumn)())
                 RaiseEvent InitializeLayout(Me, New InitializeLayoutEventArgs(DisplayLayout))
