@@ -15,8 +15,8 @@ if [ ${#need[@]} -gt 0 ]; then
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${need[@]}" >/dev/null
 fi
 
-dotnet build -v q -nologo stubs/SqlServer/SqlServer.vbproj
-dotnet build -v q -nologo "$([ "${1:-test}" = start ] && echo src/EditSQLViewDesign.vbproj || echo tests/Tests.vbproj)"
+dotnet build -v q -nologo -clp:ErrorsOnly stubs/SqlServer/SqlServer.vbproj
+dotnet build -v q -nologo -clp:ErrorsOnly "$([ "${1:-test}" = start ] && echo src/EditSQLViewDesign.vbproj || echo tests/Tests.vbproj)"
 
 # PostgreSQL behind the SQL Server stand-in: a cluster of its own on 127.0.0.1:5433.
 pg=$(ls -d /usr/lib/postgresql/*/bin | sort -V | tail -1)
@@ -40,7 +40,7 @@ if [ "${1:-test}" = start ]; then
   if [ -n "${DISPLAY:-}" ]; then mono $exe; else xvfb-run -a mono $exe; fi
 else
   runner=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
-  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/Tests.dll | tee /tmp/renvobex-tests.log
+  timeout 1200 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/Tests.dll | tee /tmp/renvobex-tests.log
   sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' /tmp/renvobex-tests.log |
     while read total errors failed skipped; do echo "tests: $((total - failed - skipped)) passed, $((failed + errors)) failed, $skipped skipped"; done
 fi
