@@ -8,7 +8,7 @@ export LANG=en_US.UTF-8
 
 need=()
 command -v mono >/dev/null || need+=(mono-complete)
-command -v xvfb-run >/dev/null || need+=(xvfb xauth)
+command -v xvfb-run >/dev/null && command -v xauth >/dev/null || need+=(xvfb xauth)
 ls /usr/lib/postgresql/*/bin/postgres >/dev/null 2>&1 || need+=(postgresql)
 if [ ${#need[@]} -gt 0 ]; then
   apt-get update -qq
