@@ -29,7 +29,7 @@ pg=$(ls -d /usr/lib/postgresql/*/bin | sort -V | tail -1)
 data=/tmp/renvobex-pg
 if [ ! -f $data/PG_VERSION ]; then
   mkdir -p $data && chown postgres $data
-  runuser -u postgres -- "$pg/initdb" -D $data -A trust -U postgres --no-sync >/dev/null
+  runuser -u postgres -- "$pg/initdb" -D $data -A trust -U postgres --no-locale --no-sync >/dev/null
 fi
 runuser -u postgres -- "$pg/pg_ctl" -D $data status >/dev/null ||
   runuser -u postgres -- "$pg/pg_ctl" -D $data -o "-p 5433 -k /tmp -c listen_addresses=127.0.0.1" -l $data/log -w start >/dev/null
