@@ -15,10 +15,9 @@ Partial Public Class frmTroubleShoot
             .Connection = New SqlConnection(New Connection().Value)
             If chkAll.Checked Then
                 .CommandText = "select EmployeeID,Name,Active from Employee order by Name asc"
-            ElseIf chkFetchActive.Checked Then
-                .CommandText = "select EmployeeID,Name,Active from Employee where Active='1' order by Name asc"
             Else
-                .CommandText = "select EmployeeID,Name,Active from Employee where Active = '0' order by Name asc"
+                .CommandText = "select EmployeeID,Name,Active from Employee where Active = @Active order by Name asc"
+                .Parameters.AddWithValue("@Active", If(chkFetchActive.Checked, 1, 0))
             End If
             .CommandType = CommandType.Text
         End With

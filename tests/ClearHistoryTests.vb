@@ -5,14 +5,14 @@ Public Class ClearHistoryTests
 
     ''' <summary>A history entry of a call sheet ("CallSheet") or an appointment ("App"), by Dana, with two field changes.</summary>
     Private Shared Sub AddHistory(ByVal kind As String, ByVal historyId As Integer, ByVal runId As Integer, ByVal changed As Date)
-        Exec("insert into " & kind & "History (HistoryID, RunID, EmployeeID, Date) values (@p0, @p1, 1, @p2)", historyId, runId, changed)
-        Exec("insert into " & kind & "HistoryDetail (HistoryID, FieldName, PreviousValue, NewValue) values (@p0, 'Dispatched', '10:00', '10:05')", historyId)
-        Exec("insert into " & kind & "HistoryDetail (HistoryID, FieldName, PreviousValue, NewValue) values (@p0, 'Clear', '11:00', '11:30')", historyId)
+        Exec("insert into " & kind & "History (HistoryID, RunID, EmployeeID, Date) values (@p0, @p1, @p2, @p3)", historyId, runId, 1, changed)
+        Exec("insert into " & kind & "HistoryDetail (HistoryID, FieldName, PreviousValue, NewValue) values (@p0, @p1, @p2, @p3)", historyId, "Dispatched", "10:00", "10:05")
+        Exec("insert into " & kind & "HistoryDetail (HistoryID, FieldName, PreviousValue, NewValue) values (@p0, @p1, @p2, @p3)", historyId, "Clear", "11:00", "11:30")
     End Sub
 
     Private Shared Sub Prepare()
         Clear("CallSheetHistoryDetail", "CallSheetHistory", "AppHistoryDetail", "AppHistory", "Employee")
-        Exec("insert into Employee (EmployeeID, Name, Active) values (1, 'Dana', 1)")
+        Exec("insert into Employee (EmployeeID, Name, Active) values (@p0, @p1, @p2)", 1, "Dana", 1)
     End Sub
 
     <Fact>
@@ -92,9 +92,9 @@ Public Class ClearHistoryTests
             grid.Rows(2).Selected = True
             Dim deleted As String = Column(grid, "FieldName")(2)
             ClickAnswering(form, "btnDelete", "Yes")
-            Assert.Equal(0L, Value("select count(*) from " & kind & "History where HistoryID = 2"))
-            Assert.Equal({If(deleted = "Clear", "Dispatched", "Clear")}, Table("select FieldName from " & kind & "HistoryDetail where HistoryID = 2").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
-            Assert.Equal(1L, Value("select count(*) from " & kind & "History where HistoryID = 1"))
+            Assert.Equal(0L, Value("select count(*) from " & kind & "History where HistoryID = @p0", 2))
+            Assert.Equal({If(deleted = "Clear", "Dispatched", "Clear")}, Table("select FieldName from " & kind & "HistoryDetail where HistoryID = @p0", 2).Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+            Assert.Equal(1L, Value("select count(*) from " & kind & "History where HistoryID = @p0", 1))
             Assert.Equal({"5", "5"}, Column(grid, "RunID"))
         End Using
     End Sub

@@ -4,13 +4,13 @@ Imports Syncfusion.Windows.Forms.Tools
 Public Class EmployeeTimeTests
 
     Private Shared Sub AddService(ByVal id As Integer, ByVal employee As Integer, ByVal start As Date, ByVal finish As Date?)
-        Exec("insert into EmployeeService (ServiceID, EmployeeID, StartTime, EndTime, Complete, Assigned, TT) values (@p0, @p1, @p2, @p3, 0, 1, 8.5)", id, employee, start, finish)
+        Exec("insert into EmployeeService (ServiceID, EmployeeID, StartTime, EndTime, Complete, Assigned, TT) values (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", id, employee, start, finish, 0, 1, 8.5)
     End Sub
 
     ''' <summary>Dana and Abe are active, Carl is not; Dana has services around 3/5/2014 and 3/6/2014.</summary>
     Private Shared Sub Prepare()
         Clear("EmployeeService", "Employee")
-        Exec("insert into Employee (EmployeeID, Name, Active) values (1, 'Dana', 1), (2, 'Abe', 1), (3, 'Carl', 0)")
+        Exec("insert into Employee (EmployeeID, Name, Active) values (@p0, @p1, @p2), (@p3, @p4, @p5), (@p6, @p7, @p8)", 1, "Dana", 1, 2, "Abe", 1, 3, "Carl", 0)
         AddService(11, 1, #3/5/2014 8:00:00 AM#, #3/5/2014 4:30:00 PM#)
         AddService(12, 1, #3/6/2014 11:30:00 PM#, Nothing)
         AddService(13, 1, #3/7/2014#, Nothing)
@@ -77,7 +77,7 @@ Public Class EmployeeTimeTests
             PickRow(grid, 1)
             Find(Of TextBox)(form, "txtBtime").Text = "22:15"
             Assert.Equal({saved}, ClickAnswering(form, "btnSaveEmpTime", "OK"))
-            Dim service = Table("select StartTime, EndTime, Complete, Assigned from EmployeeService where ServiceID = 12").Rows(0)
+            Dim service = Table("select StartTime, EndTime, Complete, Assigned from EmployeeService where ServiceID = @p0", 12).Rows(0)
             Assert.Equal({#3/6/2014 10:15:00 PM#, DBNull.Value, 0, 1}, service.ItemArray)
             Assert.Equal({"Abe", "Dana"}, Find(Of ListBox)(form, "lstEmp").Items.Cast(Of String))
 
@@ -87,7 +87,7 @@ Public Class EmployeeTimeTests
             Find(Of TextBox)(form, "txtETime").Text = "17:45"
             Find(Of TextBox)(form, "txtEDate").Text = "3/6/2014"
             Assert.Equal({saved}, ClickAnswering(form, "btnSaveEmpTime", "OK"))
-            service = Table("select StartTime, EndTime, Complete, Assigned from EmployeeService where ServiceID = 11").Rows(0)
+            service = Table("select StartTime, EndTime, Complete, Assigned from EmployeeService where ServiceID = @p0", 11).Rows(0)
             Assert.Equal({#3/5/2014 9:15:00 AM#, #3/6/2014 5:45:00 PM#, 1, 0}, service.ItemArray)
         End Using
     End Sub

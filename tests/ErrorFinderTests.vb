@@ -9,9 +9,12 @@ Public Class ErrorFinderTests
     ''' <summary>Call sheets 1 and 4 have no ServiceType, 2 no Complaint and no CallerType; appointments have no errors.</summary>
     Private Shared Sub Prepare()
         Clear("CallSheet", "Appointment")
-        Exec("update AdminSet set AppCallerTypeID = 7, AppServiceTypeID = 8, AppComplaintID = 9 where ID = 1")
-        Exec("insert into CallSheet (Run, ServiceType, Complaint, CallerType) values (1, null, 3, 3), (2, 3, null, null), (3, 3, 3, 3), (4, null, 3, 3)")
-        Exec("insert into Appointment (AppointmentID, ServiceType, Complaint, CallerType) values (1, 3, 3, 3)")
+        Exec("update AdminSet set AppCallerTypeID = @p0, AppServiceTypeID = @p1, AppComplaintID = @p2 where ID = @p3", 7, 8, 9, 1)
+        Dim runs As (Run As Integer, ServiceType As Integer?, Complaint As Integer?, CallerType As Integer?)() = {(1, Nothing, 3, 3), (2, 3, Nothing, Nothing), (3, 3, 3, 3), (4, Nothing, 3, 3)}
+        For Each run In runs
+            Exec("insert into CallSheet (Run, ServiceType, Complaint, CallerType) values (@p0, @p1, @p2, @p3)", run.Item1, run.Item2, run.Item3, run.Item4)
+        Next
+        Exec("insert into Appointment (AppointmentID, ServiceType, Complaint, CallerType) values (@p0, @p1, @p2, @p3)", 1, 3, 3, 3)
     End Sub
 
     <Fact>
@@ -48,7 +51,7 @@ Public Class ErrorFinderTests
     <Fact>
     Public Sub ClickingAnErrorCountShowsTheKeysOfThoseRows()
         Prepare()
-        Exec("update CallSheet set Complaint = 3")
+        Exec("update CallSheet set Complaint = @p0", 3)
         Using form = Start()
             Dim labelClick = GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             Using answers As New Dialogs("OK", "OK", "OK")

@@ -171,17 +171,17 @@ Friend Module Rows
     ''' </summary>
     Sub AddRun(ByVal run As Integer, ByVal received As Date, Optional ByVal cancel As Integer = 0, Optional ByVal refused As Integer = 0)
         Exec("insert into CallSheet (Run, CallDate, CallReceived, Dispatched, EnRoute, OnScene, Contact, Transport, Arrived, Clear, Complete, Cancel, Refused) " &
-             "values (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, 1, @p10, @p11)",
+             "values (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12)",
              run, received.Date, received, received.AddMinutes(1), received.AddMinutes(2), received.AddMinutes(3),
-             received.AddMinutes(4), received.AddMinutes(5), received.AddMinutes(6), received.AddMinutes(7), cancel, refused)
+             received.AddMinutes(4), received.AddMinutes(5), received.AddMinutes(6), received.AddMinutes(7), 1, cancel, refused)
     End Sub
 
     Sub AddPatient(ByVal id As Integer, ByVal firstName As String, ByVal lastName As String, Optional ByVal code As String = Nothing,
                    Optional ByVal pickup As String = "Home", Optional ByVal destination As String = "Clinic", Optional ByVal active As Integer = 1,
                    Optional ByVal born As Date = #3/5/1980#)
         Exec("insert into Patient (PatientID, FirstName, LastName, SSN, DoB, LastPickupLocation, LastPUAddress, LastDestination, LastDestAddress, Active, CallerType, LastServiceType) " &
-             "values (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, 2, 2)",
-             id, firstName, lastName, code, born, pickup, "1 Main St", destination, "9 Oak Ave", active)
+             "values (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11)",
+             id, firstName, lastName, code, born, pickup, "1 Main St", destination, "9 Oak Ave", active, 2, 2)
     End Sub
 
     ''' <summary>Sets one stage time of a call sheet.</summary>

@@ -62,7 +62,7 @@ Public Class PatientTests
             Find(Of TextBox)(form, "txtFirstName1").Text = "Bob"
             Find(Of TextBox)(form, "txtLastName1").Text = "Coles"
             Click(form, "btnFix1")
-            Assert.Equal({"BC111990", "Bob", "Coles"}, Table("select SSN, FirstName, LastName from Patient where PatientID = 2").Rows(0).ItemArray)
+            Assert.Equal({"BC111990", "Bob", "Coles"}, Table("select SSN, FirstName, LastName from Patient where PatientID = @p0", 2).Rows(0).ItemArray)
             Assert.Equal({"C1", "BC111990"}, Table("select PatientID from CallSheet order by Run desc").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
             Assert.Equal({"Bell, Ann", "Coles, Bob"}, Names(form))
         End Using
@@ -77,7 +77,7 @@ Public Class PatientTests
         Using form = Start()
             Dim list = GetList(form)
             Click(form, "Button4")
-            Assert.Equal(3L, Value("select count(*) from Patient where Active = 1"))
+            Assert.Equal(3L, Value("select count(*) from Patient where Active = @p0", 1))
             list.SelectedIndex = 1
             Click(form, "Button4")
             Assert.Equal({1, 0, 1}, Table("select Active from Patient order by PatientID").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
@@ -90,12 +90,12 @@ Public Class PatientTests
     <Fact>
     Public Sub CleanGivesCodesFromInitialsAndBirthToPatientsAndCallSheets()
         Clear("Patient", "CallSheet")
-        Exec("update AdminSet set AppCallerTypeID = 7, AppServiceTypeID = 8 where ID = 1")
+        Exec("update AdminSet set AppCallerTypeID = @p0, AppServiceTypeID = @p1 where ID = @p2", 7, 8, 1)
         AddPatient(10, "Ann", "Bell", "X1")
         AddPatient(11, "Al", "Brown", "X2")
         AddPatient(12, "", "Nameless", "X3")
         AddPatient(13, "Cy", "Dunn Lee", "X4", born:=#11/1/1975#)
-        Exec("update Patient set CallerType = null, LastServiceType = null where PatientID = 13")
+        Exec("update Patient set CallerType = null, LastServiceType = null where PatientID = @p0", 13)
         AddCall(1, 10, "X1")
         AddCall(2, 11, "X2")
         Using form = Start()
@@ -106,8 +106,8 @@ Public Class PatientTests
         Assert.Equal({"BA531980AA1", "BA531980", "X3", "DLC1111975"}, Table("select SSN from Patient order by PatientID").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
         Assert.Equal({"BA531980AA1", "BA531980"}, Table("select PatientID from CallSheet order by Run").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
         Assert.Equal({1, 1, 0, 1}, Table("select Active from Patient order by PatientID").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
-        Assert.Equal({7, 8}, Table("select CallerType, LastServiceType from Patient where PatientID = 13").Rows(0).ItemArray)
-        Assert.Equal({2, 2}, Table("select CallerType, LastServiceType from Patient where PatientID = 10").Rows(0).ItemArray)
+        Assert.Equal({7, 8}, Table("select CallerType, LastServiceType from Patient where PatientID = @p0", 13).Rows(0).ItemArray)
+        Assert.Equal({2, 2}, Table("select CallerType, LastServiceType from Patient where PatientID = @p0", 10).Rows(0).ItemArray)
     End Sub
 
     <Fact>
