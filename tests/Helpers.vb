@@ -117,10 +117,10 @@ Friend Module Ui
         Return CType(GetType(frmTroubleShoot).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), T)
     End Function
 
-    ''' <summary>Selects a tab; tabs 3 and 4 ask for the password, answered with the one given.</summary>
-    Sub SelectTab(ByVal form As Form, ByVal index As Integer, Optional ByVal password As String = "MRESCAD")
+    ''' <summary>Selects a tab; tabs 3 and 4 ask for the password, answered with MRESCAD.</summary>
+    Sub SelectTab(ByVal form As Form, ByVal index As Integer)
         If index >= 3 Then
-            Using answer As New Dialogs(password)
+            Using answer As New Dialogs("MRESCAD")
                 Find(Of TabControl)(form, "TabControlExt1").SelectedIndex = index
                 Assert.Empty(answer.Messages)
             End Using
