@@ -1589,7 +1589,7 @@ Partial Public Class frmTroubleShoot
         'ToolTip1
         '
         Me.ToolTip1.AutomaticDelay = 0
-        Me.ToolTip1.AutoPopDelay = 0
+        Me.ToolTip1.AutoPopDelay = 1
         Me.ToolTip1.InitialDelay = 0
         Me.ToolTip1.ReshowDelay = 0
         Me.ToolTip1.ShowAlways = True
