@@ -155,9 +155,16 @@ Partial Public Class frmTroubleShoot
     Private Sub btnSaveEmpTime_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSaveEmpTime.Click
 
         Dim sq As String
-        ' The grid's active row index is used directly as an index into the dataset table. This
-        ' assumes an active row exists and that the grid rows are in the same order as the table
-        ' rows.
+        ' The grid's active row index is used directly as an index into the dataset table, so the
+        ' grid rows must be in the same order as the table rows. Nothing is saved without an active
+        ' row, or while the start boxes hold a placeholder or another text that is no time or date.
+        If grdEmpTime.ActiveRow Is Nothing Then
+            Exit Sub
+        End If
+        If Not IsDate(txtBtime.Text) OrElse Not IsDate(txtBDate.Text) Then
+            MsgBox("Please Check Date and Time Format", MsgBoxStyle.Critical, "RENVOBEX CAD")
+            Exit Sub
+        End If
         Dim fldRowid As Integer = CInt(dsEmpTime.Tables(0).Rows(grdEmpTime.ActiveRow.Index).Item("ServiceID"))
 
         Dim Sttime As Date
@@ -222,8 +229,8 @@ Partial Public Class frmTroubleShoot
         End With
         Dim blnSaved As Boolean
         Try
-            ' An SqlException is reported and the employee list reload below still runs. Other
-            ' exception types are not caught here.
+            ' An SqlException is reported, and the handler ends there: the edit boxes keep what
+            ' was entered. Other exception types are not caught here.
             objConn.Open()
             myCmd.ExecuteNonQuery()
             blnSaved = True
@@ -233,9 +240,12 @@ Partial Public Class frmTroubleShoot
         Finally
             myCmd = Nothing
         End Try
+        If Not blnSaved Then
+            objConn.Close()
+            Exit Sub
+        End If
         ' The employee list is reloaded with the same filter as the radio buttons. It reuses the
-        ' same connection: if Open above succeeded it is still open and is closed after the list
-        ' is filled, and otherwise Fill opens and closes it itself.
+        ' same connection, which Open above left open, and closes it after the list is filled.
         dsEmpData = Nothing
         Dim sqlDa As New SqlDataAdapter()
         dsEmpData = New DataSet
@@ -322,12 +332,13 @@ Partial Public Class frmTroubleShoot
     Private Sub TabControlExt1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TabControlExt1.SelectedIndexChanged
         ' Tabs 3, 4, 5 and 6 prompt for the password every time they are selected. A wrong entry
         ' sends the user back to tab 0. Setting index 0 raises this event again, but tab 0 is not
-        ' guarded, so it stops there.
+        ' guarded, so it stops there. The password is the TabPassword setting in the config file;
+        ' without that setting no entry is accepted.
         If TabControlExt1.SelectedIndex = 4 Or TabControlExt1.SelectedIndex = 5 Then
             Dim wfmWarning As New subWarning
             wfmWarning.txtPwd.Visible = True
             wfmWarning.ShowDialog()
-            If wfmWarning.txtPwd.Text <> "MRESCAD" Then
+            If Not wfmWarning.txtPwd.Text.Equals(System.Configuration.ConfigurationManager.AppSettings("TabPassword")) Then
                 MsgBox("Please call RENVOBEX Support 1.555.010.0199")
                 TabControlExt1.SelectedIndex = 0
             End If
@@ -336,7 +347,7 @@ Partial Public Class frmTroubleShoot
             Dim wfmWarning As New subWarning
             wfmWarning.txtPwd.Visible = True
             wfmWarning.ShowDialog()
-            If wfmWarning.txtPwd.Text <> "MRESCAD" Then
+            If Not wfmWarning.txtPwd.Text.Equals(System.Configuration.ConfigurationManager.AppSettings("TabPassword")) Then
                 MsgBox("Please call RENVOBEX Support 1.555.010.0199")
                 TabControlExt1.SelectedIndex = 0
             End If

@@ -161,6 +161,19 @@ Partial Public Class frmTroubleShoot
     ''' with the current date range and flags.
     ''' </summary>
     Private Sub btnAETime_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAETime.Click
+        ' Nothing is written without an active run, or while a box holds its placeholder or another
+        ' text that is no date or time, so a save never stops halfway.
+        If Me.grdTimes.ActiveRow Is Nothing Then
+            Exit Sub
+        End If
+        For Each Box As TextBox In New TextBox() {txtCallDate, txtCallTime, txtDPDate, txtDPTime, txtERDate, txtERTime, txtOSDate, txtOSTime, _
+                                                  txtCTDate, txtCTTime, txtTRDate, txtTRTime, txtARDate, txtARTime, txtCLDate, txtCLTime}
+            If Not IsDate(Box.Text) Then
+                MsgBox("Please Check Date and Time Format", MsgBoxStyle.Critical, "RENVOBEX CAD")
+                Box.Select()
+                Exit Sub
+            End If
+        Next
         Me.Cursor = Cursors.WaitCursor
         ' The run number is taken before any update runs, so it stays the same for all eight
         ' statements even if the grid changes later.
@@ -172,32 +185,40 @@ Partial Public Class frmTroubleShoot
         ' Keeps only the date part of one box and only the time part of the other, then joins
         ' them. In en-US, "3/5/2014" and "14:07" give "3/5/2014 2:07:00 PM".
         Dim ConcatDateTime1 As Date = CDate(Convert.ToDateTime(txtCallDate.Text).ToShortDateString & " " & Convert.ToDateTime(txtCallTime.Text).ToLongTimeString)
-        ' The Date is turned into SQL text with the current culture's format, so the server has to
-        ' read dates in that same order.
-        Dim SQLUpdate1 As String = "Update CallSheet Set CallReceived = '" & ConcatDateTime1 & "'  where Run  = '" & RunNumber & "'"
+        ' Each moment goes to the server as a Date parameter, whatever the culture's date order.
+        Dim SQLUpdate1 As String = "Update CallSheet Set CallReceived = @Time where Run = @Run"
         With Command
             .Connection = Connection
             .CommandType = CommandType.Text
             .CommandText = SQLUpdate1
+            .Parameters.AddWithValue("@Time", ConcatDateTime1)
+            .Parameters.AddWithValue("@Run", RunNumber)
         End With
         ' The connection is opened once here and reused by every later update and by the reload
-        ' below.
+        ' below. When it cannot be opened, the message is shown and nothing more is tried.
         Try
             Connection.Open()
             Command.ExecuteNonQuery()
         Catch SQLErrs
             MsgBox(SQLErrs.Message)
         End Try
+        If Connection.State <> ConnectionState.Open Then
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
 
         ' Each column is a separate UPDATE with no transaction, so columns written before a
         ' failure stay written. Only SqlException is caught; the text-to-date conversions sit
-        ' outside the Try blocks.
+        ' outside the Try blocks, and the check at the top lets through only boxes that convert.
         Dim ConcatDateTime2 As Date = CDate(Convert.ToDateTime(txtDPDate.Text).ToShortDateString & " " & Convert.ToDateTime(txtDPTime.Text).ToLongTimeString)
-        Dim SQLUpdate2 As String = "Update CallSheet Set Dispatched = '" & ConcatDateTime2 & "'  where Run  = '" & RunNumber & "'"
+        Dim SQLUpdate2 As String = "Update CallSheet Set Dispatched = @Time where Run = @Run"
         With Command
             .Connection = Connection
             .CommandType = CommandType.Text
             .CommandText = SQLUpdate2
+            .Parameters.Clear()
+            .Parameters.AddWithValue("@Time", ConcatDateTime2)
+            .Parameters.AddWithValue("@Run", RunNumber)
         End With
         Try
             Command.ExecuteNonQuery()
@@ -206,11 +227,14 @@ Partial Public Class frmTroubleShoot
         End Try
 
         Dim ConcatDateTime3 As Date = CDate(Convert.ToDateTime(txtERDate.Text).ToShortDateString & " " & Convert.ToDateTime(txtERTime.Text).ToLongTimeString)
-        Dim SQLUpdate3 As String = "Update CallSheet Set EnRoute = '" & ConcatDateTime3 & "'  where Run  = '" & RunNumber & "'"
+        Dim SQLUpdate3 As String = "Update CallSheet Set EnRoute = @Time where Run = @Run"
         With Command
             .Connection = Connection
             .CommandType = CommandType.Text
             .CommandText = SQLUpdate3
+            .Parameters.Clear()
+            .Parameters.AddWithValue("@Time", ConcatDateTime3)
+            .Parameters.AddWithValue("@Run", RunNumber)
         End With
         Try
             Command.ExecuteNonQuery()
@@ -219,11 +243,14 @@ Partial Public Class frmTroubleShoot
         End Try
 
         Dim ConcatDateTime4 As Date = CDate(Convert.ToDateTime(txtOSDate.Text).ToShortDateString & " " & Convert.ToDateTime(txtOSTime.Text).ToLongTimeString)
-        Dim SQLUpdate4 As String = "Update CallSheet Set OnScene = '" & ConcatDateTime4 & "'  where Run  = '" & RunNumber & "'"
+        Dim SQLUpdate4 As String = "Update CallSheet Set OnScene = @Time where Run = @Run"
         With Command
             .Connection = Connection
             .CommandType = CommandType.Text
             .CommandText = SQLUpdate4
+            .Parameters.Clear()
+            .Parameters.AddWithValue("@Time", ConcatDateTime4)
+            .Parameters.AddWithValue("@Run", RunNumber)
         End With
         Try
             Command.ExecuteNonQuery()
@@ -234,11 +261,14 @@ Partial Public Class frmTroubleShoot
         ' format, such as "01/01/1900", takes the first branch.
         If txtCTDate.Text <> "1/1/1900" Then
             Dim ConcatDateTime5 As Date = CDate(Convert.ToDateTime(txtCTDate.Text).ToShortDateString & " " & Convert.ToDateTime(txtCTTime.Text).ToLongTimeString)
-            Dim SQLUpdate5 As String = "Update CallSheet Set Contact = '" & ConcatDateTime5 & "'  where Run  = '" & RunNumber & "'"
+            Dim SQLUpdate5 As String = "Update CallSheet Set Contact = @Time where Run = @Run"
             With Command
                 .Connection = Connection
                 .CommandType = CommandType.Text
                 .CommandText = SQLUpdate5
+                .Parameters.Clear()
+                .Parameters.AddWithValue("@Time", ConcatDateTime5)
+                .Parameters.AddWithValue("@Run", RunNumber)
             End With
             Try
                 Command.ExecuteNonQuery()
@@ -253,6 +283,7 @@ Partial Public Class frmTroubleShoot
                 .Connection = Connection
                 .CommandType = CommandType.Text
                 .CommandText = SQLUpdate5
+                .Parameters.Clear()
             End With
             Try
                 Command.ExecuteNonQuery()
@@ -261,11 +292,14 @@ Partial Public Class frmTroubleShoot
             End Try
         End If
         Dim ConcatDateTime6 As Date = CDate(Convert.ToDateTime(txtTRDate.Text).ToShortDateString & " " & Convert.ToDateTime(txtTRTime.Text).ToLongTimeString)
-        Dim SQLUpdate6 As String = "Update CallSheet Set Transport = '" & ConcatDateTime6 & "'  where Run  = '" & RunNumber & "'"
+        Dim SQLUpdate6 As String = "Update CallSheet Set Transport = @Time where Run = @Run"
         With Command
             .Connection = Connection
             .CommandType = CommandType.Text
             .CommandText = SQLUpdate6
+            .Parameters.Clear()
+            .Parameters.AddWithValue("@Time", ConcatDateTime6)
+            .Parameters.AddWithValue("@Run", RunNumber)
         End With
         Try
             Command.ExecuteNonQuery()
@@ -275,11 +309,14 @@ Partial Public Class frmTroubleShoot
 
         Dim ConcatDateTime7 As Date = CDate(Convert.ToDateTime(txtARDate.Text).ToShortDateString & " " & Convert.ToDateTime(txtARTime.Text).ToLongTimeString)
 
-        Dim SQLUpdate7 As String = "Update CallSheet Set Arrived = '" & ConcatDateTime7 & "'  where Run  = '" & RunNumber & "'"
+        Dim SQLUpdate7 As String = "Update CallSheet Set Arrived = @Time where Run = @Run"
         With Command
             .Connection = Connection
             .CommandType = CommandType.Text
             .CommandText = SQLUpdate7
+            .Parameters.Clear()
+            .Parameters.AddWithValue("@Time", ConcatDateTime7)
+            .Parameters.AddWithValue("@Run", RunNumber)
         End With
         Try
             Command.ExecuteNonQuery()
@@ -287,11 +324,14 @@ Partial Public Class frmTroubleShoot
             MsgBox(SQLErrs.Message)
         End Try
         Dim ConcatDateTime8 As Date = CDate(Convert.ToDateTime(txtCLDate.Text).ToShortDateString & " " & Convert.ToDateTime(txtCLTime.Text).ToLongTimeString)
-        Dim SQLUpdate8 As String = "Update CallSheet Set Clear = '" & ConcatDateTime8 & "'  where Run  = '" & RunNumber & "'"
+        Dim SQLUpdate8 As String = "Update CallSheet Set Clear = @Time where Run = @Run"
         With Command
             .Connection = Connection
             .CommandType = CommandType.Text
             .CommandText = SQLUpdate8
+            .Parameters.Clear()
+            .Parameters.AddWithValue("@Time", ConcatDateTime8)
+            .Parameters.AddWithValue("@Run", RunNumber)
         End With
         Try
             Command.ExecuteNonQuery()
@@ -339,18 +379,20 @@ Partial Public Class frmTroubleShoot
             ' combinations picks exactly one Cancel/Refused pair, and only completed runs are
             ' listed.
             If CancelIt = True And RefusedIt = False Then
-                .CommandText = "select Run,CallDate,CallReceived,Dispatched,EnRoute,OnScene,Contact,Transport,Arrived,Clear from CallSheet where Complete ='1' and Cancel = '1' and Refused= '0' and CallDate between '" & _
-                DateBegin & "'  and   '" & DateEnd & "' order by Run asc"
+                .CommandText = "select Run,CallDate,CallReceived,Dispatched,EnRoute,OnScene,Contact,Transport,Arrived,Clear from CallSheet where Complete ='1' and Cancel = '1' and Refused= '0' and CallDate between @DateBegin" & _
+                "  and   @DateEnd order by Run asc"
             ElseIf RefusedIt = True And CancelIt = False Then
-                .CommandText = "select Run,CallDate,CallReceived,Dispatched,EnRoute,OnScene,Contact,Transport,Arrived,Clear from CallSheet where Complete ='1' and Cancel = '0' and Refused= '1' and CallDate between '" & _
-                DateBegin & "'  and   '" & DateEnd & "' order by Run asc"
+                .CommandText = "select Run,CallDate,CallReceived,Dispatched,EnRoute,OnScene,Contact,Transport,Arrived,Clear from CallSheet where Complete ='1' and Cancel = '0' and Refused= '1' and CallDate between @DateBegin" & _
+                "  and   @DateEnd order by Run asc"
             ElseIf CancelIt = True And RefusedIt = True Then
-                .CommandText = "select Run,CallDate,CallReceived,Dispatched,EnRoute,OnScene,Contact,Transport,Arrived,Clear from CallSheet where Complete ='1' and Cancel = '1' and Refused= '1' and CallDate between '" & _
-                DateBegin & "'  and   '" & DateEnd & "' order by Run asc"
+                .CommandText = "select Run,CallDate,CallReceived,Dispatched,EnRoute,OnScene,Contact,Transport,Arrived,Clear from CallSheet where Complete ='1' and Cancel = '1' and Refused= '1' and CallDate between @DateBegin" & _
+                "  and   @DateEnd order by Run asc"
             Else
-                .CommandText = "select Run,CallDate,CallReceived,Dispatched,EnRoute,OnScene,Contact,Transport,Arrived,Clear from CallSheet where Complete ='1' and Cancel = '0' and Refused= '0' and CallDate between '" & _
-                DateBegin & "'  and   '" & DateEnd & "' order by Run asc"
+                .CommandText = "select Run,CallDate,CallReceived,Dispatched,EnRoute,OnScene,Contact,Transport,Arrived,Clear from CallSheet where Complete ='1' and Cancel = '0' and Refused= '0' and CallDate between @DateBegin" & _
+                "  and   @DateEnd order by Run asc"
             End If
+            .Parameters.AddWithValue("@DateBegin", DateBegin)
+            .Parameters.AddWithValue("@DateEnd", DateEnd)
             .CommandType = CommandType.Text
 
         End With
@@ -358,10 +400,12 @@ Partial Public Class frmTroubleShoot
         ' Because the DataSet is new, the "CallSheet" table filled here is table 0, which is the
         ' index AfterRowActivate reads.
         DA.Fill(dsTime, "CallSheet")
+        Connection.Close()
 
         grdTimes.DataSource = dsTime
 
-        ' The wait cursor is restored only when the whole save and reload finishes.
+        ' The wait cursor is restored when the whole save and reload finishes, or above when the
+        ' connection cannot be opened.
         Me.Cursor = Cursors.Default
 
     End Sub

@@ -5,12 +5,15 @@ Partial Public Class frmTroubleShoot
 
 
     ''' <summary>
-    ''' Fills blank stage times on the rows already held in dsTime, then always reloads dsTime and
-    ''' rebinds the grid, whether or not the user confirmed. The rows filled are the ones from the
-    ''' previous load, not a fresh query. dsTime must already hold that table, because the loop
-    ''' reads its first table.
+    ''' Fills blank stage times on the rows already held in dsTime, then reloads dsTime and rebinds
+    ''' the grid, whether or not the user confirmed, unless the database cannot be reached. The rows
+    ''' filled are the ones from the previous load, not a fresh query. Before Get Times has loaded
+    ''' that table there is nothing to fill, and nothing is done.
     ''' </summary>
     Private Sub btnFillTime_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFillTime.Click
+        If dsTime Is Nothing Then
+            Exit Sub
+        End If
         If MsgBox("All blank time(s) will be modify by database default" & vbCrLf & _
                   "If you have question, Please contact RENVOBEX Support" & vbCrLf & _
                   "Are you sure?", MsgBoxStyle.YesNo, "RENVOBEX Database") = MsgBoxResult.Yes Then
@@ -21,8 +24,9 @@ Partial Public Class frmTroubleShoot
 
             Dim Command As New SqlCommand
             Dim sCommand As String
-            ' One connection serves every update in the loop. It opens on the first update and
-            ' stays open for the rest.
+            ' One connection serves every update in the loop. It is opened before the loop and
+            ' stays open for the rest; when it cannot be opened, the message is shown and the
+            ' handler ends.
             Dim Connection As New SqlConnection(New RENVOBEX.DAC.Connection().Value)
             Dim Count As Integer
             Dim Run As Integer
@@ -34,6 +38,13 @@ Partial Public Class frmTroubleShoot
             Dim Transport As Date
             Dim Arrived As Date
             Dim Clear As Date
+            Try
+                Connection.Open()
+            Catch ErrException As SqlException
+                MsgBox(ErrException.Message)
+                Cursor = Cursors.Default
+                Exit Sub
+            End Try
 
             ' All eight times are read once per row before any update. Each later stage therefore
             ' decides from the row as loaded, not from values written earlier in this pass.
@@ -70,9 +81,7 @@ Partial Public Class frmTroubleShoot
                     Command.Connection = Connection
                     Command.CommandType = CommandType.Text
                     ' Open throws when the connection is already open, and the empty catch lets
-                    ' every later update reuse the open connection. A real failure to open is
-                    ' swallowed as well. ExecuteNonQuery then throws InvalidOperationException,
-                    ' which the SqlException catch below does not take.
+                    ' every update reuse the connection opened before the loop.
                     Try
                         Connection.Open()
                     Catch
@@ -683,6 +692,7 @@ Partial Public Class frmTroubleShoot
             Next
 
             Command = Nothing
+            Connection.Close()
 
         End If
 

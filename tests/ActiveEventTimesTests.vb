@@ -61,23 +61,47 @@ Public Class ActiveEventTimesTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub SaveWritesTheBoxesToTheRunAndReloads()
+    <Theory>
+    <InlineData("en-US", "3/6/2014")>
+    <InlineData("en-GB", "06/03/2014")>
+    Public Sub SaveWritesTheBoxesToTheRunAndReloads(ByVal culture As String, ByVal nextDay As String)
         Clear("CallSheet")
         AddRun(51, #3/5/2014 2:07:00 PM#)
         SetStage(51, "Contact", Blank)
+        InCulture(culture, Sub()
+                               Using form = Start()
+                                   Dim grid = GetTimes(form)
+                                   PickRow(grid, 0)
+                                   Find(Of TextBox)(form, "txtDPTime").Text = "14:30:00"
+                                   Find(Of TextBox)(form, "txtCLDate").Text = nextDay
+                                   Click(form, "btnAETime")
+                                   Dim run = Table("select Dispatched, Contact, Clear, CallReceived from CallSheet where Run = @p0", 51).Rows(0)
+                                   Assert.Equal(#3/5/2014 2:30:00 PM#, run("Dispatched"))
+                                   Assert.Equal(Blank, run("Contact"))
+                                   Assert.Equal(#3/6/2014 2:14:00 PM#, run("Clear"))
+                                   Assert.Equal(#3/5/2014 2:07:00 PM#, run("CallReceived"))
+                                   Assert.Equal(#3/5/2014 2:30:00 PM#, grid.Rows(0).Cells("Dispatched").Value)
+                               End Using
+                           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SaveWritesNothingWithoutARunAFullSetOfBoxesOrTheDatabase()
+        Clear("CallSheet")
+        AddRun(52, #3/5/2014 2:07:00 PM#)
         Using form = Start()
             Dim grid = GetTimes(form)
+            Click(form, "btnAETime")
             PickRow(grid, 0)
             Find(Of TextBox)(form, "txtDPTime").Text = "14:30:00"
-            Find(Of TextBox)(form, "txtCLDate").Text = "3/6/2014"
-            Click(form, "btnAETime")
-            Dim run = Table("select Dispatched, Contact, Clear, CallReceived from CallSheet where Run = @p0", 51).Rows(0)
-            Assert.Equal(#3/5/2014 2:30:00 PM#, run("Dispatched"))
-            Assert.Equal(Blank, run("Contact"))
-            Assert.Equal(#3/6/2014 2:14:00 PM#, run("Clear"))
-            Assert.Equal(#3/5/2014 2:07:00 PM#, run("CallReceived"))
-            Assert.Equal(#3/5/2014 2:30:00 PM#, grid.Rows(0).Cells("Dispatched").Value)
+            Find(Of TextBox)(form, "txtTRDate").Text = "mm/dd/yyyy"
+            Assert.Equal({"Please Check Date and Time Format"}, ClickAnswering(form, "btnAETime", "OK"))
+            Find(Of TextBox)(form, "txtTRDate").Text = "3/5/2014"
+            Using New Unreachable()
+                Assert.Single(ClickAnswering(form, "btnAETime", "OK"))
+            End Using
+            Assert.Equal(Cursors.Default, form.Cursor)
+            Assert.Equal(#3/5/2014 2:08:00 PM#, Value("select Dispatched from CallSheet where Run = @p0", 52))
         End Using
     End Sub
 
@@ -99,6 +123,23 @@ Public Class ActiveEventTimesTests
             Assert.Equal(#3/5/2014 10:00:01 AM#, run("EnRoute"))
             Assert.Equal(#3/5/2014 10:03:00 AM#, run("OnScene"))
             Assert.Equal(#3/5/2014 11:06:01 AM#, Value("select Clear from CallSheet where Run = @p0", 62))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FillTimeDoesNothingBeforeGetTimesOrWithoutTheDatabase()
+        Clear("CallSheet")
+        AddRun(63, #3/5/2014 10:00:00 AM#)
+        SetStage(63, "Dispatched", Blank)
+        Using form = Start()
+            SelectTab(form, 4)
+            Click(form, "btnFillTime")
+            GetTimes(form)
+            Using New Unreachable()
+                Assert.Equal(2, ClickAnswering(form, "btnFillTime", "Yes", "OK").Count)
+            End Using
+            Assert.Equal(Cursors.Default, form.Cursor)
+            Assert.Equal(Blank, Value("select Dispatched from CallSheet where Run = @p0", 63))
         End Using
     End Sub
 

@@ -93,6 +93,25 @@ Public Class EmployeeTimeTests
     End Sub
 
     <Fact>
+    Public Sub SaveWritesNothingWithoutARowAStartOrTheDatabase()
+        Prepare()
+        Using form = Start()
+            Dim grid = PickDana(form)
+            Click(form, "btnSaveEmpTime")
+            PickRow(grid, 0)
+            Find(Of TextBox)(form, "txtBDate").Text = "mm/dd/yyyy"
+            Assert.Equal({"Please Check Date and Time Format"}, ClickAnswering(form, "btnSaveEmpTime", "OK"))
+            Find(Of TextBox)(form, "txtBDate").Text = "3/5/2014"
+            Find(Of TextBox)(form, "txtBtime").Text = "09:15"
+            Using New Unreachable()
+                Assert.DoesNotContain("New Updated Data", Assert.Single(ClickAnswering(form, "btnSaveEmpTime", "OK")))
+            End Using
+            Assert.Equal("09:15", Find(Of TextBox)(form, "txtBtime").Text)
+            Assert.Equal(#3/5/2014 8:00:00 AM#, Value("select StartTime from EmployeeService where ServiceID = @p0", 11))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LeavingABadlyFormedTimeOrDateBoxSaysSo()
         Dim leave = GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Using form = Start()

@@ -1,3 +1,4 @@
+Imports System.Configuration
 Imports System.Data.SqlClient
 Imports System.Reflection
 Imports EditSQLViewDesign
@@ -98,6 +99,23 @@ Friend Class Dialogs
 
 End Class
 
+''' <summary>While it lives, the program's connection string points at a port on this machine where no server listens.</summary>
+Friend Class Unreachable
+    Implements IDisposable
+
+    Private ReadOnly setting As ConnectionStringSettings = ConfigurationManager.ConnectionStrings("RENVOBEX")
+    Private ReadOnly saved As String = setting.ConnectionString
+
+    Public Sub New()
+        setting.ConnectionString = "Data Source=127.0.0.1,1;Connect Timeout=1"
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        setting.ConnectionString = saved
+    End Sub
+
+End Class
+
 ''' <summary>The program's window, as the start opens it, and its controls by name.</summary>
 Friend Module Ui
 
@@ -149,6 +167,17 @@ Friend Module Ui
     Sub PickRow(ByVal grid As DataGridView, ByVal index As Integer)
         grid.CurrentCell = grid.Rows(index).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
         Application.DoEvents()
+    End Sub
+
+    ''' <summary>Runs the steps under a regional setting, such as en-GB's day-first dates.</summary>
+    Sub InCulture(ByVal name As String, ByVal steps As Action)
+        Dim saved = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(name)
+        Try
+            steps()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = saved
+        End Try
     End Sub
 
     ''' <summary>The values of one column of the grid, top to bottom.</summary>
