@@ -23,10 +23,10 @@ Partial Public Class frmTroubleShoot
 
     Private Sub btnHistory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHistory.Click
 
-        ' The run range is checked only in run-ID mode. Any other state falls through to the date
-        ' range.
+        ' The run range is checked only in run-ID mode: both boxes must hold numbers. Any other
+        ' state falls through to the date range.
         If chkRunID.Checked = True Then
-            If txtSRun.Text = "" Or txtERun.Text = "" Then
+            If Not IsNumeric(txtSRun.Text) Or Not IsNumeric(txtERun.Text) Then
                 MsgBox("Missing Run ID numbers")
                 Exit Sub
             End If
@@ -68,8 +68,11 @@ Partial Public Class frmTroubleShoot
                     ' ToShortDateString drops the time, so TS and TE both fall at midnight.
                     ' AddDays(1) brings the whole end day in: a range ending on day D runs up to
                     ' midnight at the start of day D+1. BETWEEN includes both ends, so entries
-                    ' stamped exactly at that midnight are returned too.
-                    .CommandText = "select * from vwCallHistory where Date between '" & TS & "' and  '" & TE.AddDays(1) & "' order by RunID asc"
+                    ' stamped exactly at that midnight are returned too. Both bounds go to the
+                    ' server as Date parameters, whatever the culture's date order.
+                    .CommandText = "select * from vwCallHistory where Date between @TS and @TE order by RunID asc"
+                    .Parameters.AddWithValue("@TS", TS)
+                    .Parameters.AddWithValue("@TE", TE.AddDays(1))
                 End If
                 .CommandType = CommandType.Text
             End With
@@ -104,7 +107,9 @@ Partial Public Class frmTroubleShoot
                     TS = dtSDate.Value.ToShortDateString
                     TE = dtEDate.Value.ToShortDateString
 
-                    .CommandText = "select * from vwAppHistory where Date between '" & TS & "' and  '" & TE.AddDays(1) & "' order by RunID asc"
+                    .CommandText = "select * from vwAppHistory where Date between @TS and @TE order by RunID asc"
+                    .Parameters.AddWithValue("@TS", TS)
+                    .Parameters.AddWithValue("@TE", TE.AddDays(1))
                 End If
                 .CommandType = CommandType.Text
             End With
@@ -259,8 +264,8 @@ Partial Public Class frmTroubleShoot
 
             Me.Cursor = Cursors.WaitCursor
 
-            ' Each pass reads chkCallSheet and chkApp to choose the table, so these boxes are
-            ' locked until every selected row is processed.
+            ' Each pass reads chkCallSheet to choose the table, so these boxes are locked until
+            ' every selected row is processed.
             chkCallSheet.Enabled = False
             chkApp.Enabled = False
             chkRunID.Enabled = False
@@ -288,8 +293,8 @@ Partial Public Class frmTroubleShoot
                     ' detail rows below.
                     Str = "Delete From CallSheetHistory Where HistoryID = '" & HistoryID & "'"
                 End If
-                If chkApp.Checked = True Then
-                    'App History
+                If chkCallSheet.Checked = False Then
+                    'App History, which the grid shows when neither box is checked
                     Str = "Delete From AppHistory Where HistoryID = @HistoryID"
                     cmd.Parameters.AddWithValue("@HistoryID", HistoryID)
                 End If
@@ -318,7 +323,7 @@ Partial Public Class frmTroubleShoot
                     Str2 = "Delete From CallSheetHistoryDetail Where HistoryID = '" & HistoryID & "' AND FieldName = @FieldName "
                     cmd.Parameters.AddWithValue("@FieldName", FieldName)
                 End If
-                If chkApp.Checked = True Then
+                If chkCallSheet.Checked = False Then
                     'App History
                     Str2 = "Delete From AppHistoryDetail Where HistoryID = @HistoryID AND FieldName = @FieldName "
                     cmd.Parameters.AddWithValue("@FieldName", FieldName)
@@ -397,7 +402,9 @@ Partial Public Class frmTroubleShoot
                     TS = dtSDate.Value.ToShortDateString
                     TE = dtEDate.Value.ToShortDateString
 
-                    .CommandText = "select * from vwCallHistory where Date between '" & TS & "' and  '" & TE.AddDays(1) & "' order by RunID asc"
+                    .CommandText = "select * from vwCallHistory where Date between @TS and @TE order by RunID asc"
+                    .Parameters.AddWithValue("@TS", TS)
+                    .Parameters.AddWithValue("@TE", TE.AddDays(1))
                 End If
                 .CommandType = CommandType.Text
             End With
@@ -433,7 +440,9 @@ Partial Public Class frmTroubleShoot
                     TS = dtSDate.Value.ToShortDateString
                     TE = dtEDate.Value.ToShortDateString
 
-                    .CommandText = "select * from vwAppHistory where Date between '" & TS & "' and  '" & TE.AddDays(1) & "' order by RunID asc"
+                    .CommandText = "select * from vwAppHistory where Date between @TS and @TE order by RunID asc"
+                    .Parameters.AddWithValue("@TS", TS)
+                    .Parameters.AddWithValue("@TE", TE.AddDays(1))
                 End If
                 .CommandType = CommandType.Text
             End With

@@ -160,31 +160,33 @@ Partial Public Class frmTroubleShoot
                             .CommandText = sqlCallSheetDelete
                         End With
 
-                        ' A failure is ignored, and the loop moves on to the next patient.
+                        ' A failure is shown, and the loop moves on to the next patient.
                         Try
                             cnCallSheet.Open()
                             cmCallSheet.ExecuteNonQuery()
 
-                        Catch
-
+                        Catch ex As Exception
+                            MsgBox(ex.Message)
                         Finally
                             cmCallSheet = Nothing
                             cnCallSheet.Close()
                         End Try
                         i = i + 1
+                    ElseIf IsDBNull(.Tables(0).Rows(o)("DoB")) Then
+                        ' Without a birth date no code can be made, so the patient keeps theirs.
                     Else
 
 
                         Dim strPatientName As String = .Tables(0).Rows(o)("LastName").ToString + " " + .Tables(0).Rows(o)("FirstName").ToString
 
                         Dim PName As String
-                        Dim arrName() As String = strPatientName.Split(New Char() {Chr(32)})
+                        Dim arrName() As String = strPatientName.Split(New Char() {Chr(32)}, StringSplitOptions.RemoveEmptyEntries)
 
                         strToken = String.Empty
 
                         ' Each space-separated word gives its first letter, so LastName "Ab" and
-                        ' FirstName "Cd Ef" give ACE. An empty piece from a doubled or trailing
-                        ' space throws, and the catch replaces all initials with RENVOBEX.
+                        ' FirstName "Cd Ef" give ACE. Doubled or trailing spaces are skipped, so no
+                        ' piece is empty.
                         Try
                             For Each PName In arrName
                                 strToken = strToken & PName.Chars(0)
@@ -194,8 +196,7 @@ Partial Public Class frmTroubleShoot
                         End Try
 
                         Dim pDoB As Date
-                        ' DoB must be set for every named active patient. A null value throws
-                        ' here, outside any Try, and ends the run.
+                        ' DoB is set here: a patient without one was passed over above.
                         pDoB = .Tables(0).Rows(o)("DoB")
 
                         ' The parts are not zero-padded. Born 5 March 1980 gives ACE531980, and 1
@@ -218,8 +219,10 @@ Partial Public Class frmTroubleShoot
                         With daPatientCount.SelectCommand
                             .Connection = cnPatientCount
                             .CommandText = "Select PatientID from Patient" + " " + _
-                            "Where SSN=@SSN"
+                            "Where (SSN=@SSN or SSN like @Suffixed) and PatientID > @PatientID"
                             .Parameters.AddWithValue("@SSN", strToken)
+                            .Parameters.AddWithValue("@Suffixed", strToken + "AA%")
+                            .Parameters.AddWithValue("@PatientID", iPID)
                             .CommandType = CommandType.Text
                         End With
 
@@ -230,8 +233,10 @@ Partial Public Class frmTroubleShoot
                         Dim sqlPatientUpdate As String
                         Dim cmPatientUpdate As New SqlCommand
 
-                        ' The count includes this patient's own row if its code already equals the
-                        ' token. For example, two matches turn ACE531980 into ACE531980AA2.
+                        ' The count takes the patients with a higher PatientID, who come earlier in
+                        ' this run, that hold the token or a suffixed form of it; this patient's own
+                        ' row is left out, so a second run gives the same codes. For example, two
+                        ' matches turn ACE531980 into ACE531980AA2.
                         If iCountDouble <> 0 Then
                             strToken = strToken + "AA" + CType(iCountDouble, String)
                         End If
@@ -248,8 +253,8 @@ Partial Public Class frmTroubleShoot
                             .Parameters.AddWithValue("@SSN", strToken)
                         End With
 
-                        ' A failed update shows the error, and the loop still continues with this
-                        ' patient's call sheets.
+                        ' A failed update shows the error, and this patient's call sheets then keep
+                        ' their code.
                         Try
                             cnPatientCount.Open()
                             cmPatientUpdate.ExecuteNonQuery()
@@ -286,42 +291,43 @@ Partial Public Class frmTroubleShoot
 
                         Dim iRun As Integer
 
-                        For i2 As Integer = 0 To dsCall.Tables(0).Rows.Count - 1
-                            iRun = 0
+                        If bResult Then
+                            For i2 As Integer = 0 To dsCall.Tables(0).Rows.Count - 1
+                                iRun = 0
 
-                            iRun = dsCall.Tables(0).Rows(i2)("Run")
-                            'update Row
+                                iRun = dsCall.Tables(0).Rows(i2)("Run")
+                                'update Row
 
-                            Dim sqlCallSheet As String
-                            Dim cmCallSheet As New SqlCommand
+                                Dim sqlCallSheet As String
+                                Dim cmCallSheet As New SqlCommand
 
-                            ' Each call sheet is updated by its Run value in its own round trip.
-                            sqlCallSheet = "Update CallSheet Set PatientID=@PatientID" + " where Run=" + "'" + CType(iRun, String) + "'"
+                                ' Each call sheet is updated by its Run value in its own round trip.
+                                sqlCallSheet = "Update CallSheet Set PatientID=@PatientID" + " where Run=" + "'" + CType(iRun, String) + "'"
 
-                            With cmCallSheet
-                                .Connection = cnPatientCount
-                                .CommandType = CommandType.Text
-                                .CommandText = sqlCallSheet
-                                ' This is the same token written to Patient, AA suffix included,
-                                ' so each call sheet carries its patient's code. It is written
-                                ' even when the Patient update failed.
-                                .Parameters.AddWithValue("@PatientID", strToken)
-                            End With
+                                With cmCallSheet
+                                    .Connection = cnPatientCount
+                                    .CommandType = CommandType.Text
+                                    .CommandText = sqlCallSheet
+                                    ' This is the same token written to Patient, AA suffix included,
+                                    ' so each call sheet carries its patient's code.
+                                    .Parameters.AddWithValue("@PatientID", strToken)
+                                End With
 
-                            Try
-                                cnPatientCount.Open()
-                                cmCallSheet.ExecuteNonQuery()
-                                bResult = True
-                            Catch ex As SqlException
-                                MsgBox(ex.Message)
-                                bResult = False
-                            Finally
-                                cmCallSheet = Nothing
-                                cnPatientCount.Close()
-                            End Try
+                                Try
+                                    cnPatientCount.Open()
+                                    cmCallSheet.ExecuteNonQuery()
+                                    bResult = True
+                                Catch ex As SqlException
+                                    MsgBox(ex.Message)
+                                    bResult = False
+                                Finally
+                                    cmCallSheet = Nothing
+                                    cnPatientCount.Close()
+                                End Try
 
 
-                        Next
+                            Next
+                        End If
                     End If
 
                     i = i + 1
@@ -375,12 +381,13 @@ Partial Public Class frmTroubleShoot
                 .CommandText = sqlPatientCallerInsert
             End With
 
-            ' Errors from either default update are ignored without notice.
+            ' An error from either default update is shown, and the run still ends.
             Try
                 cnPatientCallerInsert.Open()
                 cmPatientCallerInsert.ExecuteNonQuery()
 
-            Catch
+            Catch ex As Exception
+                MsgBox(ex.Message)
 
             Finally
                 cmPatientCallerInsert = Nothing
@@ -405,7 +412,8 @@ Partial Public Class frmTroubleShoot
                 cnPatientServiceInsert.Open()
                 cmPatientServiceInsert.ExecuteNonQuery()
 
-            Catch
+            Catch ex As Exception
+                MsgBox(ex.Message)
 
             Finally
                 cmPatientServiceInsert = Nothing
@@ -442,6 +450,9 @@ Partial Public Class frmTroubleShoot
     ''' label unchanged.
     ''' </summary>
     Private Sub btnPatientInfo1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPatientInfo1.Click
+        If lstPatient1.SelectedIndex = -1 Then
+            Exit Sub
+        End If
 
         Dim cn As SqlConnection
         Dim dsCount As New DataSet
@@ -452,8 +463,8 @@ Partial Public Class frmTroubleShoot
 
         With daPatientCount.SelectCommand
             .Connection = cn
-            ' This uses the same list-to-row mapping as the selection handler, so a patient must
-            ' be selected first.
+            ' This uses the same list-to-row mapping as the selection handler; with no patient
+            ' selected, the handler has already ended above.
             .CommandText = "select * from CallSheet where PID = " & "'" & dsPatient.Tables(0).Rows(lstPatient1.SelectedIndex)("PatientID") & "'"
             .CommandType = CommandType.Text
 

@@ -27,6 +27,8 @@ Public Class ClearHistoryTests
             Find(Of CheckBox)(form, "chkCallSheet").Checked = True
             Find(Of TextBox)(form, "txtSRun").Text = "5"
             Assert.Equal({"Missing Run ID numbers"}, ClickAnswering(form, "btnHistory", "OK"))
+            Find(Of TextBox)(form, "txtERun").Text = "1O"
+            Assert.Equal({"Missing Run ID numbers"}, ClickAnswering(form, "btnHistory", "OK"))
             Dim grid = Find(Of UltraGrid)(form, "grdHistory")
             Assert.Null(grid.DataSource)
             Find(Of TextBox)(form, "txtERun").Text = "10"
@@ -38,34 +40,39 @@ Public Class ClearHistoryTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub GetHistoryByDateRangeCountsTheWholeEndDayAndShowsAppointmentsWhenNeitherIsChecked()
+    <Theory>
+    <InlineData("en-US")>
+    <InlineData("en-GB")>
+    Public Sub GetHistoryByDateRangeCountsTheWholeEndDayAndShowsAppointmentsWhenNeitherIsChecked(ByVal culture As String)
         Prepare()
         AddHistory("App", 1, 7, #3/4/2014 11:00:00 PM#)
         AddHistory("App", 2, 8, #3/5/2014 8:00:00 AM#)
         AddHistory("App", 3, 9, #3/6/2014 11:00:00 PM#)
         AddHistory("App", 4, 10, #3/7/2014 8:00:00 AM#)
         AddHistory("CallSheet", 5, 11, #3/6/2014 8:00:00 AM#)
-        Using form = Start()
-            SelectTab(form, 3)
-            Find(Of CheckBox)(form, "chkDate").Checked = True
-            Find(Of DateTimePickerAdv)(form, "dtSDate").Value = #3/5/2014#
-            Find(Of DateTimePickerAdv)(form, "dtEDate").Value = #3/6/2014#
-            Click(form, "btnHistory")
-            Assert.Equal({"8", "8", "9", "9"}, Column(Find(Of UltraGrid)(form, "grdHistory"), "RunID"))
-        End Using
+        InCulture(culture, Sub()
+                               Using form = Start()
+                                   SelectTab(form, 3)
+                                   Find(Of CheckBox)(form, "chkDate").Checked = True
+                                   Find(Of DateTimePickerAdv)(form, "dtSDate").Value = #3/5/2014#
+                                   Find(Of DateTimePickerAdv)(form, "dtEDate").Value = #3/6/2014#
+                                   Click(form, "btnHistory")
+                                   Assert.Equal({"8", "8", "9", "9"}, Column(Find(Of UltraGrid)(form, "grdHistory"), "RunID"))
+                               End Using
+                           End Sub)
     End Sub
 
     <Theory>
     <InlineData("chkCallSheet", "CallSheet")>
     <InlineData("chkApp", "App")>
+    <InlineData(Nothing, "App")>
     Public Sub DeleteRemovesTheSelectedRowsOnlyWhenConfirmed(ByVal box As String, ByVal kind As String)
         Prepare()
         AddHistory(kind, 1, 5, #3/5/2014 10:00:00 AM#)
         AddHistory(kind, 2, 6, #3/5/2014 11:00:00 AM#)
         Using form = Start()
             SelectTab(form, 3)
-            Find(Of CheckBox)(form, box).Checked = True
+            If box IsNot Nothing Then Find(Of CheckBox)(form, box).Checked = True
             Find(Of TextBox)(form, "txtSRun").Text = "1"
             Find(Of TextBox)(form, "txtERun").Text = "9"
             Click(form, "btnHistory")

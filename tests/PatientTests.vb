@@ -38,7 +38,10 @@ Public Class PatientTests
         AddCall(2, 2, "C2")
         AddCall(3, 1, "C1")
         Using form = Start()
-            GetList(form).SelectedIndex = 1
+            Dim list = GetList(form)
+            Click(form, "btnPatientInfo1")
+            Assert.Equal("", Find(Of Label)(form, "lblCount1").Text)
+            list.SelectedIndex = 1
             Assert.Equal({"C2", "Bo", "Cole", "Work", "1 Main St", "Hospital", "9 Oak Ave"},
                          {"txtPatientID1", "txtFirstName1", "txtLastName1", "txtP", "txtPu", "txtd", "txtdest"}.Select(Function(n) Find(Of TextBox)(form, n).Text))
             Click(form, "btnPatientInfo1")
@@ -95,19 +98,44 @@ Public Class PatientTests
         AddPatient(11, "Al", "Brown", "X2")
         AddPatient(12, "", "Nameless", "X3")
         AddPatient(13, "Cy", "Dunn Lee", "X4", born:=#11/1/1975#)
+        AddPatient(14, "Abe", "Burns", "X5")
+        AddPatient(15, "Eve", "Fox", "X6")
         Exec("update Patient set CallerType = null, LastServiceType = null where PatientID = @p0", 13)
+        Exec("update Patient set DoB = null where PatientID = @p0", 15)
         AddCall(1, 10, "X1")
         AddCall(2, 11, "X2")
         Using form = Start()
             SelectTab(form, 1)
-            Assert.Equal({"Are you sure?", "Completed"}, ClickAnswering(form, "Button3", "Yes", "OK"))
+            ' A second run keeps the codes of the first.
+            For Each pass In {1, 2}
+                Assert.Equal({"Are you sure?", "Completed"}, ClickAnswering(form, "Button3", "Yes", "OK"))
+            Next
             Assert.True(Find(Of Button)(form, "Button5").Visible)
         End Using
-        Assert.Equal({"BA531980AA1", "BA531980", "X3", "DLC1111975"}, Table("select SSN from Patient order by PatientID").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
-        Assert.Equal({"BA531980AA1", "BA531980"}, Table("select PatientID from CallSheet order by Run").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
-        Assert.Equal({1, 1, 0, 1}, Table("select Active from Patient order by PatientID").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+        Assert.Equal({"BA531980AA2", "BA531980AA1", "X3", "DLC1111975", "BA531980", "X6"}, Table("select SSN from Patient order by PatientID").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+        Assert.Equal({"BA531980AA2", "BA531980AA1"}, Table("select PatientID from CallSheet order by Run").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+        Assert.Equal({1, 1, 0, 1, 1, 1}, Table("select Active from Patient order by PatientID").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
         Assert.Equal({7, 8}, Table("select CallerType, LastServiceType from Patient where PatientID = @p0", 13).Rows(0).ItemArray)
         Assert.Equal({2, 2}, Table("select CallerType, LastServiceType from Patient where PatientID = @p0", 10).Rows(0).ItemArray)
+    End Sub
+
+    <Fact>
+    Public Sub CleanLeavesTheCallSheetsOfAPatientWhoseNewCodeIsRefused()
+        Clear("Patient", "CallSheet")
+        AddPatient(1, "Ann", "Bell", "BA531980", active:=0)
+        AddPatient(2, "Ann", "Bell", "X2", pickup:="Work")
+        AddCall(1, 2, "X2")
+        Exec("alter table Patient add constraint OneCodeEach unique (SSN)")
+        Try
+            Using form = Start()
+                SelectTab(form, 1)
+                Dim messages = ClickAnswering(form, "Button3", "Yes", "OK", "OK")
+                Assert.StartsWith("duplicate key value violates unique constraint", messages(1))
+            End Using
+        Finally
+            Exec("alter table Patient drop constraint OneCodeEach")
+        End Try
+        Assert.Equal("X2", Value("select PatientID from CallSheet where Run = @p0", 1))
     End Sub
 
     <Fact>
