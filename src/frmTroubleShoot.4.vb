@@ -503,15 +503,15 @@ Partial Public Class frmTroubleShoot
     ''' </summary>
     Private Sub grdTimes_InitializeRow(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeRowEventArgs) Handles grdTimes.InitializeRow
         ' The cells are converted to Date, so the checks below compare full date and time values
-        ' even though the grid shows only HH:mm:ss.
-        Dim dtCallReceived As Date = e.Row.Cells("CallReceived").Value
-        Dim dtDispatched As Date = e.Row.Cells("Dispatched").Value
-        Dim dtEnRoute As Date = e.Row.Cells("EnRoute").Value
-        Dim dtOnScene As Date = e.Row.Cells("OnScene").Value
-        Dim dtContact As Date = e.Row.Cells("Contact").Value
-        Dim dtTransport As Date = e.Row.Cells("Transport").Value
-        Dim dtArrived As Date = e.Row.Cells("Arrived").Value
-        Dim dtClear As Date = e.Row.Cells("Clear").Value
+        ' even though the grid shows only HH:mm:ss. A NULL counts as not recorded, 1/1/1900.
+        Dim dtCallReceived As Date = StageTime(e.Row.Cells("CallReceived").Value)
+        Dim dtDispatched As Date = StageTime(e.Row.Cells("Dispatched").Value)
+        Dim dtEnRoute As Date = StageTime(e.Row.Cells("EnRoute").Value)
+        Dim dtOnScene As Date = StageTime(e.Row.Cells("OnScene").Value)
+        Dim dtContact As Date = StageTime(e.Row.Cells("Contact").Value)
+        Dim dtTransport As Date = StageTime(e.Row.Cells("Transport").Value)
+        Dim dtArrived As Date = StageTime(e.Row.Cells("Arrived").Value)
+        Dim dtClear As Date = StageTime(e.Row.Cells("Clear").Value)
         If dtCallReceived > dtDispatched Then
             e.Row.Appearance.BackColor = Color.Red
         End If
@@ -541,4 +541,12 @@ Partial Public Class frmTroubleShoot
             e.Row.Appearance.BackColor = Color.Red
         End If
     End Sub
+
+    ''' <summary>A stage time of a call sheet as the checks read it: NULL is not recorded, 1/1/1900.</summary>
+    Private Function StageTime(ByVal value As Object) As Date
+        If IsDBNull(value) Then
+            Return #1/1/1900#
+        End If
+        Return value
+    End Function
 End Class

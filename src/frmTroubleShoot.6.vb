@@ -51,17 +51,16 @@ Partial Public Class frmTroubleShoot
             ' Example: CallReceived 10:00:00 with Dispatched and EnRoute both blank gives
             ' Dispatched 10:00:01 and EnRoute 10:00:01, not 10:00:02.
             For Count = 0 To dsTime.Tables(0).Rows.Count - 1
-                ' A NULL in any of these columns cannot convert to Date and throws here. That
-                ' leaves the handler before the remaining rows and before the reload.
+                ' A NULL in any of these columns counts as blank, as 1 Jan 1900 does.
                 Run = dsTime.Tables(0).Rows(Count).Item("Run")
-                CallReceived = dsTime.Tables(0).Rows(Count).Item("CallReceived")
-                Dispatched = dsTime.Tables(0).Rows(Count).Item("Dispatched")
-                EnRoute = dsTime.Tables(0).Rows(Count).Item("EnRoute")
-                OnScene = dsTime.Tables(0).Rows(Count).Item("OnScene")
-                Contact = dsTime.Tables(0).Rows(Count).Item("Contact")
-                Transport = dsTime.Tables(0).Rows(Count).Item("Transport")
-                Arrived = dsTime.Tables(0).Rows(Count).Item("Arrived")
-                Clear = dsTime.Tables(0).Rows(Count).Item("Clear")
+                CallReceived = StageTime(dsTime.Tables(0).Rows(Count).Item("CallReceived"))
+                Dispatched = StageTime(dsTime.Tables(0).Rows(Count).Item("Dispatched"))
+                EnRoute = StageTime(dsTime.Tables(0).Rows(Count).Item("EnRoute"))
+                OnScene = StageTime(dsTime.Tables(0).Rows(Count).Item("OnScene"))
+                Contact = StageTime(dsTime.Tables(0).Rows(Count).Item("Contact"))
+                Transport = StageTime(dsTime.Tables(0).Rows(Count).Item("Transport"))
+                Arrived = StageTime(dsTime.Tables(0).Rows(Count).Item("Arrived"))
+                Clear = StageTime(dsTime.Tables(0).Rows(Count).Item("Clear"))
                 'Dispatched-------------------------------------------
                 If Dispatched = "1/1/1900" Then
 

@@ -89,12 +89,13 @@ Public Class ActiveEventTimesTests
     Public Sub SaveWritesNothingWithoutARunAFullSetOfBoxesOrTheDatabase()
         Clear("CallSheet")
         AddRun(52, #3/5/2014 2:07:00 PM#)
+        Exec("update CallSheet set Transport = null where Run = @p0", 52)
         Using form = Start()
             Dim grid = GetTimes(form)
             Click(form, "btnAETime")
             PickRow(grid, 0)
             Find(Of TextBox)(form, "txtDPTime").Text = "14:30:00"
-            Find(Of TextBox)(form, "txtTRDate").Text = "mm/dd/yyyy"
+            Assert.Equal("mm/dd/yyyy", Find(Of TextBox)(form, "txtTRDate").Text)
             Assert.Equal({"Please Check Date and Time Format"}, ClickAnswering(form, "btnAETime", "OK"))
             Find(Of TextBox)(form, "txtTRDate").Text = "3/5/2014"
             Using New Unreachable()
@@ -113,6 +114,8 @@ Public Class ActiveEventTimesTests
         SetStage(61, "EnRoute", Blank)
         AddRun(62, #3/5/2014 11:00:00 AM#)
         SetStage(62, "Clear", Blank)
+        AddRun(64, #3/5/2014 12:00:00 PM#)
+        Exec("update CallSheet set Arrived = null where Run = @p0", 64)
         Using form = Start()
             GetTimes(form)
             ClickAnswering(form, "btnFillTime", "No")
@@ -123,6 +126,7 @@ Public Class ActiveEventTimesTests
             Assert.Equal(#3/5/2014 10:00:01 AM#, run("EnRoute"))
             Assert.Equal(#3/5/2014 10:03:00 AM#, run("OnScene"))
             Assert.Equal(#3/5/2014 11:06:01 AM#, Value("select Clear from CallSheet where Run = @p0", 62))
+            Assert.Equal(#3/5/2014 12:05:01 PM#, Value("select Arrived from CallSheet where Run = @p0", 64))
         End Using
     End Sub
 
