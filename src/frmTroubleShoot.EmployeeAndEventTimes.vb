@@ -118,35 +118,27 @@ Partial Public Class frmTroubleShoot
     End Sub
 
     Private Sub grdEmpTime_AfterRowActivate(ByVal sender As Object, ByVal e As EventArgs) Handles grdEmpTime.AfterRowActivate
-        Dim StTime As String
-        Dim EnTime As String
         Try
             ' This uses the same grid-row to table-row mapping as the save. A null or unreadable
             ' time falls back to the placeholder values, and the save and Leave handlers test for
             ' those placeholders.
-            StTime = Format(Convert.ToDateTime(dsEmpTime.Tables(0).Rows(grdEmpTime.ActiveRow.Index).Item("StartTime")), "HH:mm")
-            txtBtime.Text = StTime
+            txtBtime.Text = Format(Convert.ToDateTime(dsEmpTime.Tables(0).Rows(grdEmpTime.ActiveRow.Index).Item("StartTime")), "HH:mm")
         Catch
             txtBtime.Text = "00:00"
         End Try
         Try
-            EnTime = Format(Convert.ToDateTime(dsEmpTime.Tables(0).Rows(grdEmpTime.ActiveRow.Index).Item("EndTime")), "HH:mm")
-            txtETime.Text = EnTime
+            txtETime.Text = Format(Convert.ToDateTime(dsEmpTime.Tables(0).Rows(grdEmpTime.ActiveRow.Index).Item("EndTime")), "HH:mm")
         Catch
             txtETime.Text = " 00:00"
         End Try
 
-        Dim StDate As String
-        Dim Endate As String
         Try
-            StDate = Convert.ToDateTime(dsEmpTime.Tables(0).Rows(grdEmpTime.ActiveRow.Index).Item("StartTime")).ToShortDateString
-            txtBDate.Text = StDate
+            txtBDate.Text = Convert.ToDateTime(dsEmpTime.Tables(0).Rows(grdEmpTime.ActiveRow.Index).Item("StartTime")).ToShortDateString
         Catch
             txtBDate.Text = "mm/dd/yyyy"
         End Try
         Try
-            Endate = Convert.ToDateTime(dsEmpTime.Tables(0).Rows(grdEmpTime.ActiveRow.Index).Item("EndTime")).ToShortDateString
-            txtEDate.Text = Endate
+            txtEDate.Text = Convert.ToDateTime(dsEmpTime.Tables(0).Rows(grdEmpTime.ActiveRow.Index).Item("EndTime")).ToShortDateString
         Catch
             txtEDate.Text = "mm/dd/yyyy"
         End Try
@@ -193,8 +185,8 @@ Partial Public Class frmTroubleShoot
             st = Convert.ToDateTime(txtEDate.Text)
             Dim eddte As Date
             eddte = st.ToShortDateString
-            Dim edtphy As Object
-            edtphy = eddte & " " & edttm
+            Dim EndTime As Object
+            EndTime = eddte & " " & edttm
             Dim strCmp As Boolean = True
             Dim strAsn As Boolean = False
             Dim Complete As Integer
@@ -216,7 +208,7 @@ Partial Public Class frmTroubleShoot
             ' @EndTime is added only in this branch because only this SQL text references it.
             ' Parameters are matched by name, so it does not matter that it is added before the
             ' others.
-            myCmd.Parameters.AddWithValue("@EndTime", CDate(edtphy))
+            myCmd.Parameters.AddWithValue("@EndTime", CDate(EndTime))
 
 
         End If

@@ -1,153 +1,109 @@
 Partial Public Class frmTroubleShoot
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
     ''' <summary>
     ''' Each box pair is filled in its own Try, so a missing or non-date value (DBNull included)
     ''' resets only that pair to its placeholder and the other timestamps still show.
     ''' </summary>
     Private Sub grdTimes_AfterRowActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdTimes.AfterRowActivate
-        Dim ActualDate3 As String
         Try
             ' The grid's active row index is used to read row n of table 0, so the grid's row
             ' order must match the DataSet's row order.
-            ActualDate3 = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("CallReceived")), "HH:mm:ss")
-
-            txtCallTime.Text = ActualDate3
+            txtCallTime.Text = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("CallReceived")), "HH:mm:ss")
         Catch
             ' This placeholder also appears when no row is active, because ActiveRow is Nothing
             ' and the lookup throws inside the Try.
             txtCallTime.Text = "00:00:00"
 
         End Try
-        Dim ActualDate2_1 As String
         Try
             ' ToShortDateString follows the current culture, and the save handler parses the text
             ' back with that same culture.
-            ActualDate2_1 = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("CallReceived")).ToShortDateString()
-            txtCallDate.Text = ActualDate2_1
+            txtCallDate.Text = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("CallReceived")).ToShortDateString()
         Catch
             txtCallDate.Text = "mm/dd/yyyy"
 
         End Try
-        Dim ActualDate1 As String
         Try
-            ActualDate1 = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Dispatched")), "HH:mm:ss")
-
-            txtDPTime.Text = ActualDate1
+            txtDPTime.Text = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Dispatched")), "HH:mm:ss")
         Catch
             txtDPTime.Text = "00:00:00"
 
         End Try
-        Dim ActualDate2 As String
         Try
-            ActualDate2 = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Dispatched")).ToShortDateString()
-            txtDPDate.Text = ActualDate2
+            txtDPDate.Text = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Dispatched")).ToShortDateString()
         Catch
             txtDPDate.Text = "mm/dd/yyyy"
 
         End Try
-        Dim ActualDate4 As String
         Try
-            ActualDate4 = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("EnRoute")), "HH:mm:ss")
-
-            txtERTime.Text = ActualDate4
+            txtERTime.Text = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("EnRoute")), "HH:mm:ss")
         Catch
             txtERTime.Text = "00:00:00"
 
         End Try
-        Dim ActualDate2_2 As String
         Try
-            ActualDate2_2 = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("EnRoute")).ToShortDateString()
-            txtERDate.Text = ActualDate2_2
+            txtERDate.Text = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("EnRoute")).ToShortDateString()
         Catch
             txtERDate.Text = "mm/dd/yyyy"
 
         End Try
-        Dim ActualDate5 As String
         Try
-            ActualDate5 = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("OnScene")), "HH:mm:ss")
-
-            txtOSTime.Text = ActualDate5
+            txtOSTime.Text = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("OnScene")), "HH:mm:ss")
         Catch
             txtOSTime.Text = "00:00:00"
 
         End Try
-        Dim ActualDate2_3 As String
         Try
-            ActualDate2_3 = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("OnScene")).ToShortDateString()
-            txtOSDate.Text = ActualDate2_3
+            txtOSDate.Text = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("OnScene")).ToShortDateString()
         Catch
             txtOSDate.Text = "mm/dd/yyyy"
 
         End Try
-        Dim ActualDate6 As String
         Try
-            ActualDate6 = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Contact")), "HH:mm:ss")
-
-            txtCTTime.Text = ActualDate6
+            txtCTTime.Text = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Contact")), "HH:mm:ss")
         Catch
             txtCTTime.Text = "00:00:00"
 
         End Try
-        Dim ActualDate2_4 As String
         Try
-            ActualDate2_4 = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Contact")).ToShortDateString()
-            txtCTDate.Text = ActualDate2_4
+            txtCTDate.Text = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Contact")).ToShortDateString()
         Catch
             txtCTDate.Text = "mm/dd/yyyy"
 
         End Try
-        Dim ActualDate7 As String
         Try
-            ActualDate7 = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Transport")), "HH:mm:ss")
-
-            txtTRTime.Text = ActualDate7
+            txtTRTime.Text = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Transport")), "HH:mm:ss")
         Catch
             txtTRTime.Text = "00:00:00"
 
         End Try
-        Dim ActualDate2_5 As String
         Try
-            ActualDate2_5 = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Transport")).ToShortDateString()
-            txtTRDate.Text = ActualDate2_5
+            txtTRDate.Text = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Transport")).ToShortDateString()
         Catch
             txtTRDate.Text = "mm/dd/yyyy"
 
         End Try
-        Dim ActualDate8 As String
         Try
-            ActualDate8 = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Arrived")), "HH:mm:ss")
-
-            txtARTime.Text = ActualDate8
+            txtARTime.Text = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Arrived")), "HH:mm:ss")
         Catch
             txtARTime.Text = "00:00:00"
 
         End Try
-        Dim ActualDate2_6 As String
         Try
-            ActualDate2_6 = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Arrived")).ToShortDateString()
-            txtARDate.Text = ActualDate2_6
+            txtARDate.Text = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Arrived")).ToShortDateString()
         Catch
             txtARDate.Text = "mm/dd/yyyy"
 
         End Try
-        Dim ActualDate9 As String
         Try
-            ActualDate9 = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Clear")), "HH:mm:ss")
-
-            txtCLTime.Text = ActualDate9
+            txtCLTime.Text = Format(Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Clear")), "HH:mm:ss")
         Catch
             txtCLTime.Text = "00:00:00"
 
         End Try
-        Dim ActualDate2_7 As String
         Try
-            ActualDate2_7 = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Clear")).ToShortDateString()
-            txtCLDate.Text = ActualDate2_7
+            txtCLDate.Text = Convert.ToDateTime(dsTime.Tables(0).Rows(Me.grdTimes.ActiveRow.Index).Item("Clear")).ToShortDateString()
         Catch
             txtCLDate.Text = "mm/dd/yyyy"
 
