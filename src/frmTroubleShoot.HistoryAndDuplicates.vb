@@ -3,8 +3,6 @@ Imports RENVOBEX
 Partial Public Class frmTroubleShoot
     Inherits System.Windows.Forms.Form
 
-#Region " Code ...... "
-
     ''' <summary>
     ''' chkApp and chkCallSheet exclude each other. Unchecking one does not check the other.
     ''' </summary>
@@ -595,6 +593,5 @@ Partial Public Class frmTroubleShoot
         MsgBox("Done")
         pBar.Value = 0
     End Sub
-#End Region
 
 End Class

@@ -149,27 +149,27 @@ Partial Public Class frmTroubleShoot
                     ' ToString turns DBNull into "", so a missing name counts as empty. Such
                     ' patients are set inactive and get no new code.
                     If .Tables(0).Rows(o)("LastName").ToString = "" Or .Tables(0).Rows(o)("FirstName").ToString = "" Then
-                        Dim cmCallSheet As New SqlCommand
-                        Dim cnCallSheet As New SqlConnection(New RENVOBEX.DAC.Connection().Value)
-                        Dim sqlCallSheetDelete As String = "Update Patient set Active=" + "'" + CStr(0) + "'" + " " + _
+                        Dim cmPatientInactive As New SqlCommand
+                        Dim cnPatientInactive As New SqlConnection(New RENVOBEX.DAC.Connection().Value)
+                        Dim sqlPatientInactive As String = "Update Patient set Active=" + "'" + CStr(0) + "'" + " " + _
                         "Where PatientID =" + "'" + CStr(iPID) + "'"
 
-                        With cmCallSheet
-                            .Connection = cnCallSheet
+                        With cmPatientInactive
+                            .Connection = cnPatientInactive
                             .CommandType = CommandType.Text
-                            .CommandText = sqlCallSheetDelete
+                            .CommandText = sqlPatientInactive
                         End With
 
                         ' A failure is shown, and the loop moves on to the next patient.
                         Try
-                            cnCallSheet.Open()
-                            cmCallSheet.ExecuteNonQuery()
+                            cnPatientInactive.Open()
+                            cmPatientInactive.ExecuteNonQuery()
 
                         Catch ex As Exception
                             MsgBox(ex.Message)
                         Finally
-                            cmCallSheet = Nothing
-                            cnCallSheet.Close()
+                            cmPatientInactive = Nothing
+                            cnPatientInactive.Close()
                         End Try
                         i = i + 1
                     ElseIf IsDBNull(.Tables(0).Rows(o)("DoB")) Then
@@ -359,7 +359,7 @@ Partial Public Class frmTroubleShoot
                 .CommandType = CommandType.Text
             End With
 
-            daPatientCount.Fill(dsAdminInfo, "AdmninData")
+            daPatientCount.Fill(dsAdminInfo, "AdminData")
             cnPatientCount.Close()
             ' AdminSet row 1 must exist with both type IDs set. A missing row or a null value
             ' throws here.
@@ -457,7 +457,6 @@ Partial Public Class frmTroubleShoot
         Dim cn As SqlConnection
         Dim dsCount As New DataSet
         Dim daPatientCount As New SqlDataAdapter
-        Dim ds As New DataSet
         cn = New SqlConnection(New RENVOBEX.DAC.Connection().Value)
         daPatientCount.SelectCommand = New SqlCommand
 
